@@ -80,6 +80,15 @@ INSERT INTO Proveedores VALUES (200, 'Bulonera SA', 'Ruta 9', '341-9', '30-2', 2
         Return Responder(respuesta, Sub() f.btnMigrarDatos.PerformClick())
     End Function
 
+    ' Opens the form, loads the folder and migrates the tab that solapa picks, with no dialog.
+    Sub MigrarSinDialogo(ByVal carpeta As String, ByVal solapa As Func(Of Migrador, TabPage))
+        Using f As Migrador = Abrir(carpeta)
+            Cargar(f, carpeta)
+            Assert.Null(Migrar(f, solapa(f)))
+            Assert.Equal(f.pgb.Maximum, f.pgb.Value)
+        End Using
+    End Sub
+
     ' Runs the action and clicks the button with that text on the modal dialog that it opens (a
     ' dialog without it is closed); returns the dialog, or Nothing when none opened.
     Function Responder(ByVal texto As String, ByVal accion As Action) As Form

@@ -5,31 +5,21 @@ Public Class MigracionTests
     <Fact>
     Public Sub MigraRubros()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            Assert.Null(Migrar(f, f.tbpRubros))
-            Assert.Equal(f.pgb.Maximum, f.pgb.Value)
-        End Using
+        MigrarSinDialogo(carpeta, Function(f) f.tbpRubros)
         Assert.Equal({"1|Herramientas", "2|Bulonería"}, Filas(Siga(carpeta), RubrosMigrados))
     End Sub
 
     <Fact>
     Public Sub MigraSubRubrosConSuRubro()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            Assert.Null(Migrar(f, f.tbpSubRubro))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f) f.tbpSubRubro)
         Assert.Equal({"10|Martillos|1", "11|Tornillos|2"}, Filas(Siga(carpeta), "SELECT IdSubRubro, NombreSubRubro, IdRubro FROM SubRubros ORDER BY 1"))
     End Sub
 
     <Fact>
     Public Sub MigraLocalidadesConElCodigoDeArea()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            Assert.Null(Migrar(f, f.tbpLocalidades))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f) f.tbpLocalidades)
         Assert.Equal({"341|Rosario", "342|Santa Fe"}, Filas(Siga(carpeta), "SELECT IdLocalidad, NombreLocalidad FROM Localidades ORDER BY 1"))
     End Sub
 

@@ -7,10 +7,7 @@ Public Class ProductosClientesTests
     <Fact>
     Public Sub TodoMigraProductosCostoStockYPrecio()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            Assert.Null(Migrar(f, f.tbpProductos))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f) f.tbpProductos)
         Assert.Equal({"P1|Martillo|0.5|KG|1|10", "P2|Tornillo|||2|11"}, Filas(Siga(carpeta), Productos))
         Assert.Equal({"P1|1|150.5|12", "P2|1|3|400"}, Filas(Siga(carpeta), Sucursales))
         Assert.Equal({"P1|1|1|250", "P2|1|1|5.25"}, Filas(Siga(carpeta), Precios))
@@ -19,11 +16,10 @@ Public Class ProductosClientesTests
     <Fact>
     Public Sub SoloProductosNoMigraCostoNiPrecio()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            f.rdbProductos.Checked = True
-            Assert.Null(Migrar(f, f.tbpProductos))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f)
+                                      f.rdbProductos.Checked = True
+                                      Return f.tbpProductos
+                                  End Function)
         Assert.Equal({"P1|Martillo|0.5|KG|1|10", "P2|Tornillo|||2|11"}, Filas(Siga(carpeta), Productos))
         Assert.Empty(Filas(Siga(carpeta), Sucursales))
         Assert.Empty(Filas(Siga(carpeta), Precios))
@@ -33,21 +29,17 @@ Public Class ProductosClientesTests
     Public Sub SoloTamanioCambiaLosProductosQueYaEstan()
         Dim carpeta As String = NuevaCarpeta()
         Ejecutar(Siga(carpeta), "INSERT INTO Productos (IdProducto, NombreProducto, IdRubro) VALUES ('P1', 'Martillo viejo', 7)")
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            f.rdbProductosSoloTamaniosKG.Checked = True
-            Assert.Null(Migrar(f, f.tbpProductos))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f)
+                                      f.rdbProductosSoloTamaniosKG.Checked = True
+                                      Return f.tbpProductos
+                                  End Function)
         Assert.Equal({"P1|Martillo viejo|0.5|KG|7|"}, Filas(Siga(carpeta), Productos))
     End Sub
 
     <Fact>
     Public Sub MigraClientesConLaLocalidadDeSuCiudad()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            Assert.Null(Migrar(f, f.tbpClientes))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f) f.tbpClientes)
         Assert.Equal({"100|Juan O'Brien|San Martín 123|341|341-555|20-1", "101|Ana||342||"},
                      Filas(Siga(carpeta), "SELECT IdCliente, NombreCliente, Direccion, IdLocalidad, Telefono, Cuit FROM Clientes ORDER BY 1"))
     End Sub
@@ -55,10 +47,7 @@ Public Class ProductosClientesTests
     <Fact>
     Public Sub MigraProveedoresConLaLocalidadDeSuCiudad()
         Dim carpeta As String = NuevaCarpeta()
-        Using f As Migrador = Abrir(carpeta)
-            Cargar(f, carpeta)
-            Assert.Null(Migrar(f, f.tbpProveedores))
-        End Using
+        MigrarSinDialogo(carpeta, Function(f) f.tbpProveedores)
         Assert.Equal({"200|Bulonera SA|Ruta 9|342|341-9|30-2"},
                      Filas(Siga(carpeta), "SELECT IdProveedor, NombreProveedor, DireccionProveedor, IdLocalidadProveedor, TelefonoProveedor, CuitProveedor FROM Proveedores"))
     End Sub

@@ -259,7 +259,7 @@ Partial Class Migrador
         'rdbProductosSoloTamaniosKG
         '
         Me.rdbProductosSoloTamaniosKG.AutoSize = True
-        Me.rdbProductosSoloTamaniosKG.Location = New System.Drawing.Point(298, 391)
+        Me.rdbProductosSoloTamaniosKG.Location = New System.Drawing.Point(340, 322)
         Me.rdbProductosSoloTamaniosKG.Name = "rdbProductosSoloTamaniosKG"
         Me.rdbProductosSoloTamaniosKG.Size = New System.Drawing.Size(110, 17)
         Me.rdbProductosSoloTamaniosKG.TabIndex = 16
@@ -269,7 +269,7 @@ Partial Class Migrador
         'lblProductos
         '
         Me.lblProductos.AutoSize = True
-        Me.lblProductos.Location = New System.Drawing.Point(5, 441)
+        Me.lblProductos.Location = New System.Drawing.Point(5, 324)
         Me.lblProductos.Name = "lblProductos"
         Me.lblProductos.Size = New System.Drawing.Size(39, 13)
         Me.lblProductos.TabIndex = 15
@@ -278,7 +278,7 @@ Partial Class Migrador
         'rdbProductos
         '
         Me.rdbProductos.AutoSize = True
-        Me.rdbProductos.Location = New System.Drawing.Point(182, 391)
+        Me.rdbProductos.Location = New System.Drawing.Point(224, 322)
         Me.rdbProductos.Name = "rdbProductos"
         Me.rdbProductos.Size = New System.Drawing.Size(97, 17)
         Me.rdbProductos.TabIndex = 13
@@ -289,7 +289,7 @@ Partial Class Migrador
         '
         Me.rdbProductosYRelacionados.AutoSize = True
         Me.rdbProductosYRelacionados.Checked = True
-        Me.rdbProductosYRelacionados.Location = New System.Drawing.Point(8, 391)
+        Me.rdbProductosYRelacionados.Location = New System.Drawing.Point(50, 322)
         Me.rdbProductosYRelacionados.Name = "rdbProductosYRelacionados"
         Me.rdbProductosYRelacionados.Size = New System.Drawing.Size(150, 17)
         Me.rdbProductosYRelacionados.TabIndex = 14
@@ -332,7 +332,7 @@ Partial Class Migrador
         Me.dgvProductos.Location = New System.Drawing.Point(3, 3)
         Me.dgvProductos.Name = "dgvProductos"
         Me.dgvProductos.ReadOnly = True
-        Me.dgvProductos.Size = New System.Drawing.Size(719, 339)
+        Me.dgvProductos.Size = New System.Drawing.Size(719, 314)
         Me.dgvProductos.TabIndex = 3
         '
         'tbpLocalidades

@@ -37,6 +37,17 @@ Public Class ProductosClientesTests
     End Sub
 
     <Fact>
+    Public Sub LasOpcionesDeProductosSeVenEnSuSolapa()
+        Using f As Migrador = Abrir(NuevaCarpeta())
+            f.tbcPrincipal.SelectedTab = f.tbpProductos
+            For Each opcion As Control In {f.lblProductos, f.rdbProductosYRelacionados, f.rdbProductos, f.rdbProductosSoloTamaniosKG}
+                Assert.True(f.tbpProductos.DisplayRectangle.Contains(opcion.Bounds), opcion.Name)
+                Assert.False(opcion.Bounds.IntersectsWith(f.dgvProductos.Bounds) OrElse opcion.Bounds.IntersectsWith(f.stsEstadoProductos.Bounds), opcion.Name)
+            Next
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub MigraClientesConLaLocalidadDeSuCiudad()
         Dim carpeta As String = NuevaCarpeta()
         MigrarSinDialogo(carpeta, Function(f) f.tbpClientes)

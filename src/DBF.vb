@@ -23,6 +23,8 @@ Public Class DBF
         ' Always opens Xevra.mdb inside the given folder through the ACE 12.0 provider, which must
         ' be installed with the same bitness as the process.
         _cadenaConexion1 = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & carpeta + "\Xevra.mdb;"
+        ' Provincias and Empleados are read from the same database.
+        _cadenaConexion2 = _cadenaConexion1
     End Sub
 
     ''' <summary>
@@ -112,7 +114,7 @@ Public Class DBF
             _oleDBCommand = cmd
             ' The column list is fixed, so the table has exactly these five columns whatever else
             ' listap_venta holds.
-            _oleDBCommand.CommandText = String.Format("SELECT CODLISTA, CODSTO, PU, CODMON, cast(ULTIMO_CAMBIO as varchar(20)) as ULTIMO_CAMBIO FROM listap_venta")
+            _oleDBCommand.CommandText = String.Format("SELECT CODLISTA, CODSTO, PU, CODMON, CStr(ULTIMO_CAMBIO) as ULTIMO_CAMBIO FROM listap_venta")
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)

@@ -39,4 +39,13 @@ Public Class CargaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub LasProvinciasSeLeenDeXevraMdb()
+        Dim carpeta As String = NuevaCarpeta()
+        Ejecutar(IO.Path.Combine(carpeta, "Xevra.mdb"), "CREATE TABLE Provincia (prv_Nombre TEXT); INSERT INTO Provincia VALUES ('Santa Fe');")
+        Dim provincias As DataTable = New DBF(carpeta).GetProvincias("Provincia")
+        Assert.Equal("Provincias", provincias.TableName)
+        Assert.Equal("Santa Fe", provincias.Rows(0)("prv_Nombre"))
+    End Sub
+
 End Class

@@ -177,9 +177,9 @@ Public Class Migrador
             Dim myDataSet As DataSet
 
             myDataAdapter = myProvider.CreateDataAdapter()
-            ' This replaces the shared myCommand, so parameters added earlier through
-            ' LoadParameter do not carry over to this command.
-            myCommand = myProvider.CreateCommand()
+            ' Runs the command that LoadParameter filled, so its parameters go with it; each call
+            ' leaves no command behind, and the next one starts anew.
+            If myCommand Is Nothing Then myCommand = myProvider.CreateCommand()
             myDataSet = New DataSet
 
             myCommand.Connection = myConnection
@@ -192,6 +192,8 @@ Public Class Migrador
 
         Catch ex As Exception
             Throw ex
+        Finally
+            myCommand = Nothing
         End Try
 
     End Sub
@@ -212,6 +214,7 @@ Public Class Migrador
         myParameter.Value = value
 
 
+        If myCommand Is Nothing Then myCommand = myProvider.CreateCommand()
         myCommand.Parameters.Add(myParameter)
     End Sub
 

@@ -10,8 +10,8 @@ Module Module1
             .Append("NombreProvincia)  ")
 
             .Append("VALUES(")
-            .Append("'" & idProvincia & "', ")
-            .Append("'" & NombreProvincia & "') ")
+            .Append("'" & DuplicarComillas(idProvincia) & "', ")
+            .Append("'" & DuplicarComillas(NombreProvincia) & "') ")
         End With
 
         Return c.ToString()
@@ -32,9 +32,9 @@ Module Module1
             If idProvincia Is Nothing Then
                 .Append("null, ")
             Else
-                .Append("'" & idProvincia & "', ")
+                .Append("'" & DuplicarComillas(idProvincia) & "', ")
             End If
-            .Append("'" & nombreLocalidad & "') ")
+            .Append("'" & DuplicarComillas(nombreLocalidad) & "') ")
         End With
 
         Return c.ToString()
@@ -78,20 +78,20 @@ Module Module1
             .AppendLine(",NivelAutorizacion")
             .AppendLine(" ) VALUES (")
 
-            .AppendLine("'" & tipoDocEmpleado & "', ")
-            .AppendLine("'" & nroDocEmpleado & "', ")
-            .AppendLine("'" & nombreEmpleado & "', ")
-            .AppendLine("'" & telefonoEmpleado & "', ")
-            .AppendLine("'" & celularEmpleado & "', ")
+            .AppendLine("'" & DuplicarComillas(tipoDocEmpleado) & "', ")
+            .AppendLine("'" & DuplicarComillas(nroDocEmpleado) & "', ")
+            .AppendLine("'" & DuplicarComillas(nombreEmpleado) & "', ")
+            .AppendLine("'" & DuplicarComillas(telefonoEmpleado) & "', ")
+            .AppendLine("'" & DuplicarComillas(celularEmpleado) & "', ")
             .AppendLine(IIf(esVendedor, 1, 0).ToString & ", ")
             .AppendLine(IIf(esComprador, 1, 0).ToString & ", ")
             If Not String.IsNullOrEmpty(idUsuario) Then
-                .AppendLine("'" & idUsuario & "',")
+                .AppendLine("'" & DuplicarComillas(idUsuario) & "',")
             Else
                 .AppendLine(" NULL,")
             End If
             .Append(comisionPorVenta.ToString & ", ")
-            .Append("'" & direccion & "', ")
+            .Append("'" & DuplicarComillas(direccion) & "', ")
 
             .Append(idLocalidad & ", ")
 
@@ -139,18 +139,18 @@ Module Module1
         With c
             .Length = 0
             .AppendLine("UPDATE Empleados SET ")
-            .AppendLine("NombreEmpleado = '" & nombreEmpleado & "', ")
-            .AppendLine("TelefonoEmpleado = '" & telefonoEmpleado & "', ")
-            .AppendLine("CelularEmpleado = '" & celularEmpleado & "', ")
+            .AppendLine("NombreEmpleado = '" & DuplicarComillas(nombreEmpleado) & "', ")
+            .AppendLine("TelefonoEmpleado = '" & DuplicarComillas(telefonoEmpleado) & "', ")
+            .AppendLine("CelularEmpleado = '" & DuplicarComillas(celularEmpleado) & "', ")
             .AppendLine("esVendedor = " & IIf(esVendedor, 1, 0).ToString & ", ")
             .AppendLine("esComprador = " & IIf(esComprador, 1, 0).ToString & ", ")
             If Not String.IsNullOrEmpty(idUsuario) Then
-                .AppendLine("IdUsuario = '" & idUsuario & "',")
+                .AppendLine("IdUsuario = '" & DuplicarComillas(idUsuario) & "',")
             Else
                 .AppendLine("IdUsuario = NULL, ")
             End If
             .Append(" ComisionPorVenta = " & comisionPorVenta.ToString & ", ")
-            .AppendLine("Direccion = '" & direccion & "', ")
+            .AppendLine("Direccion = '" & DuplicarComillas(direccion) & "', ")
             .AppendLine("IdLocalidad = " & idLocalidad)
             If geoLocalizacionLat <> 0 Then
                 .AppendLine(", GeoLocalizacionLat = " & geoLocalizacionLat.ToString)
@@ -171,8 +171,8 @@ Module Module1
             End If
             .AppendFormat(", NivelAutorizacion = {0}", nivelAutorizacion)
 
-            .AppendLine("WHERE TipoDocEmpleado = '" & tipoDocEmpleado & "'")
-            .AppendLine("  AND NroDocEmpleado = '" & nroDocEmpleado & "'")
+            .AppendLine("WHERE TipoDocEmpleado = '" & DuplicarComillas(tipoDocEmpleado) & "'")
+            .AppendLine("  AND NroDocEmpleado = '" & DuplicarComillas(nroDocEmpleado) & "'")
         End With
         Return c.ToString
     End Function
@@ -213,8 +213,8 @@ Module Module1
             .AppendLine("   ,RequiereRevisionAdministrativa")
             .AppendLine("  ) VALUES (")
             .AppendLine(idCategoria.ToString)
-            .AppendLine("   ,'" & nombreCategoria & "'")
-            .AppendLine("   ,'" & idGrupoCategoria & "'")
+            .AppendLine("   ,'" & DuplicarComillas(nombreCategoria) & "'")
+            .AppendLine("   ,'" & DuplicarComillas(idGrupoCategoria) & "'")
             .AppendLine("   ," & descuentoRecargo.ToString)
             If IdCaja > 0 Then
                 .AppendLine(" ," & IdCaja.ToString)
@@ -222,7 +222,7 @@ Module Module1
                 .AppendLine(" ,NULL")
             End If
             If Not String.IsNullOrEmpty(IdTipoComprobante) Then
-                .AppendLine("  ,'" & IdTipoComprobante & "'")
+                .AppendLine("  ,'" & DuplicarComillas(IdTipoComprobante) & "'")
             Else
                 .AppendLine(" ,NULL")
             End If
@@ -242,7 +242,7 @@ Module Module1
                 .AppendLine(" ,NULL")
             End If
             If Not String.IsNullOrEmpty(IdProducto) Then
-                .AppendLine("  ,'" & IdProducto & "'")
+                .AppendLine("  ,'" & DuplicarComillas(IdProducto) & "'")
             Else
                 .AppendLine(" ,NULL")
             End If
@@ -279,8 +279,8 @@ Module Module1
             .Length = 0
             .AppendLine("UPDATE Categorias SET ")
 
-            .AppendLine(" NombreCategoria = '" & nombreCategoria & "', ")
-            .AppendLine(" IdGrupoCategoria = '" & idGrupoCategoria & "', ")
+            .AppendLine(" NombreCategoria = '" & DuplicarComillas(nombreCategoria) & "', ")
+            .AppendLine(" IdGrupoCategoria = '" & DuplicarComillas(idGrupoCategoria) & "', ")
             .AppendLine(" DescuentoRecargo = " & descuentoRecargo.ToString() & "")
             If IdCaja > 0 Then
                 .AppendLine("     ,IdCaja = " & IdCaja.ToString)
@@ -288,7 +288,7 @@ Module Module1
                 .AppendLine("     ,IdCaja = NULL")
             End If
             If Not String.IsNullOrEmpty(IdTipoComprobante) Then
-                .AppendLine("      ,IdTipoComprobante = '" & IdTipoComprobante.ToString & "'")
+                .AppendLine("      ,IdTipoComprobante = '" & DuplicarComillas(IdTipoComprobante.ToString) & "'")
             Else
                 .AppendLine("      ,IdTipoComprobante = NULL")
             End If
@@ -308,7 +308,7 @@ Module Module1
                 .AppendLine("      ,IdCuentaSecundaria = NULL")
             End If
             If Not String.IsNullOrEmpty(IdProducto) Then
-                .AppendLine("      ,IdProducto = '" & IdProducto.ToString & "'")
+                .AppendLine("      ,IdProducto = '" & DuplicarComillas(IdProducto.ToString) & "'")
             Else
                 .AppendLine("      ,IdProducto = NULL")
             End If
@@ -333,7 +333,7 @@ Module Module1
             .Append("  ,NombreCategoria")
             .Append(" ) VALUES (")
             .Append("   " & idCategoria.ToString)
-            .Append("  ,'" & nombreCategoria & "'")
+            .Append("  ,'" & DuplicarComillas(nombreCategoria) & "'")
             .Append(")")
         End With
         Return c.ToString
@@ -544,12 +544,12 @@ Module Module1
             .Append(") VALUES (")
             .Append(IdCliente.ToString() & ", ")
             .Append(CodigoCliente.ToString() & ", ")
-            .Append("'" & nombreCliente & "', ")
-            .Append("'" & nombreDeFantasia & "', ")
-            .Append("'" & direccion & "', ")
-            .AppendFormat("'{0}',", direccionAdicional)
+            .Append("'" & DuplicarComillas(nombreCliente) & "', ")
+            .Append("'" & DuplicarComillas(nombreDeFantasia) & "', ")
+            .Append("'" & DuplicarComillas(direccion) & "', ")
+            .AppendFormat("'{0}',", DuplicarComillas(direccionAdicional))
             .Append(idLocalidad & ", ")
-            .Append("'" & telefono & "', ")
+            .Append("'" & DuplicarComillas(telefono) & "', ")
             If fechaNacimiento = #12:00:00 AM# Then
                 .Append("null, ")
             Else
@@ -557,12 +557,12 @@ Module Module1
             End If
 
             .Append("'" & nroOperacion & "', ")
-            .Append("'" & correoElectronico & "', ")
-            .Append("'" & celular & "', ")
-            .Append("'" & nombreTrabajo & "', ")
-            .Append("'" & direccionTrabajo & "', ")
-            .Append("'" & telefonoTrabajo & "', ")
-            .Append("'" & correoTrabajo & "', ")
+            .Append("'" & DuplicarComillas(correoElectronico) & "', ")
+            .Append("'" & DuplicarComillas(celular) & "', ")
+            .Append("'" & DuplicarComillas(nombreTrabajo) & "', ")
+            .Append("'" & DuplicarComillas(direccionTrabajo) & "', ")
+            .Append("'" & DuplicarComillas(telefonoTrabajo) & "', ")
+            .Append("'" & DuplicarComillas(correoTrabajo) & "', ")
             If idLocalidadTrabajo > 0 Then
                 .Append(idLocalidadTrabajo.ToString() & ", ")
             Else
@@ -579,12 +579,12 @@ Module Module1
             End If
             .Append(" " & idCategoria & ", ")
             .Append(" " & CInt(idCategoriaFiscal) & ", ")
-            .Append(" '" & cuit & "', ")
-            .Append(" '" & tipoDocVendedor & "', ")
-            .Append(" '" & nrodocVendedor & "', ")
-            .Append(" '" & observacion & "', ")
+            .Append(" '" & DuplicarComillas(cuit) & "', ")
+            .Append(" '" & DuplicarComillas(tipoDocVendedor) & "', ")
+            .Append(" '" & DuplicarComillas(nrodocVendedor) & "', ")
+            .Append(" '" & DuplicarComillas(observacion) & "', ")
             .Append(idListaPrecios.ToString & ",")
-            .Append(" '" & IdZonaGeografica & "', ")
+            .Append(" '" & DuplicarComillas(IdZonaGeografica) & "', ")
             .Append(limiteDeCredito.ToString & ", ")
             If idSucursalAsociada > 0 Then
                 .Append(idSucursalAsociada.ToString & ", ")
@@ -594,7 +594,7 @@ Module Module1
             .Append(descuentoRecargoPorc.ToString & ", ")
             .Append(" '" & Activo.ToString & "',")
             If Not String.IsNullOrEmpty(IdTipoComprobante) Then
-                .Append(" '" & IdTipoComprobante.ToString & "', ")
+                .Append(" '" & DuplicarComillas(IdTipoComprobante.ToString) & "', ")
             Else
                 .AppendLine("NULL, ")
             End If
@@ -609,7 +609,7 @@ Module Module1
                 .AppendLine("NULL, ")
             End If
             If Not String.IsNullOrEmpty(IngresosBrutos) Then
-                .Append(" '" & IngresosBrutos.ToString & "', ")
+                .Append(" '" & DuplicarComillas(IngresosBrutos.ToString) & "', ")
             Else
                 .AppendLine("NULL, ")
             End If
@@ -655,18 +655,18 @@ Module Module1
                 .AppendLine("NULL,")
             End If
             If Not String.IsNullOrEmpty(NroCertExension) Then
-                .Append(" '" & NroCertExension.ToString & "', ")
+                .Append(" '" & DuplicarComillas(NroCertExension.ToString) & "', ")
             Else
                 .AppendLine("NULL, ")
             End If
             If Not String.IsNullOrEmpty(NroCertPropio) Then
-                .Append(" '" & NroCertPropio.ToString & "', ")
+                .Append(" '" & DuplicarComillas(NroCertPropio.ToString) & "', ")
             Else
                 .AppendLine("NULL, ")
             End If
 
             If nroDocCliente > 0 Then
-                .Append("'" & tipoDocCliente & "',")
+                .Append("'" & DuplicarComillas(tipoDocCliente) & "',")
                 .Append("" & nroDocCliente.ToString & ",")
             Else
                 .Append("null, ")
@@ -679,31 +679,31 @@ Module Module1
                 .Append("null, ")
             End If
 
-            .Append("'" & paginaWeb & "',")
+            .Append("'" & DuplicarComillas(paginaWeb) & "',")
             .Append(LimiteDiasVtoFactura.ToString & ",")
             .Append("'" & ModificarDatos & "',")
             .Append("'" & EsResidente & "', ")
-            .Append("'" & CorreoAdministrativo & "'")
+            .Append("'" & DuplicarComillas(CorreoAdministrativo) & "'")
             .Append("," & IdEstadoCliente.ToString())
 
             .AppendFormat(", {0}", IdCobrador)
             .AppendFormat(", {0}", IdTipoCliente)
-            .AppendFormat(", '{0}'", HoraInicio)
-            .AppendFormat(", '{0}'", HoraFin)
-            .AppendFormat(", '{0}'", HoraInicio2)
-            .AppendFormat(", '{0}'", HoraFin2)
-            .AppendFormat(", '{0}'", HoraSabInicio)
-            .AppendFormat(", '{0}'", HoraSabFin)
-            .AppendFormat(", '{0}'", HoraSabInicio2)
-            .AppendFormat(", '{0}'", HoraSabFin2)
-            .AppendFormat(", '{0}'", HoraDomInicio)
-            .AppendFormat(", '{0}'", HoraDomFin)
-            .AppendFormat(", '{0}'", HoraDomInicio2)
-            .AppendFormat(", '{0}'", HoraDomFin2)
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraInicio))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraFin))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraInicio2))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraFin2))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraSabInicio))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraSabFin))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraSabInicio2))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraSabFin2))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraDomInicio))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraDomFin))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraDomInicio2))
+            .AppendFormat(", '{0}'", DuplicarComillas(HoraDomFin2))
             .AppendFormat(", '{0}'", GetStringFromBoolean(HorarioCorrido))
             .AppendFormat(", '{0}'", GetStringFromBoolean(HorarioCorridoSab))
             .AppendFormat(", '{0}'", GetStringFromBoolean(HorarioCorridoDom))
-            .AppendFormat(", '{0}'", NroVersion)
+            .AppendFormat(", '{0}'", DuplicarComillas(NroVersion))
             If FechaActualizacionVersion.HasValue Then
                 .AppendFormat(", '{0}'", FechaActualizacionVersion.Value.ToString("yyyyMMdd HH:mm:ss"))
             Else
@@ -724,18 +724,18 @@ Module Module1
             Else
                 .AppendFormat(", null")
             End If
-            .AppendFormat(", '{0}'", BackupAutoCuenta)
+            .AppendFormat(", '{0}'", DuplicarComillas(BackupAutoCuenta))
             .AppendFormat(", {0}", GetStringFromBoolean(BackupAutoConfig))
             .AppendFormat(", {0}", GetStringFromBoolean(TienePreciosConIVA))
             .AppendFormat(", {0}", GetStringFromBoolean(ConsultaPreciosConIVA))
             .AppendFormat(", {0}", GetStringFromBoolean(TieneServidorDedicado))
-            .AppendFormat(", '{0}'", MotorBaseDatos)
+            .AppendFormat(", '{0}'", DuplicarComillas(MotorBaseDatos))
             .AppendFormat(", {0}", CantidadDePCs)
             .AppendFormat(", {0}", HorasCapacitacionPactadas)
             .AppendFormat(", {0}", HorasCapacitacionRealizadas)
 
             If Not String.IsNullOrEmpty(CBU) Then
-                .AppendFormat("           ,'{0}'", CBU)
+                .AppendFormat("           ,'{0}'", DuplicarComillas(CBU))
             Else
                 .AppendFormat("           ,null")
             End If
@@ -750,18 +750,18 @@ Module Module1
                 .AppendFormat("           ,null")
             End If
             If Not String.IsNullOrEmpty(NumeroCuentaBancaria) Then
-                .AppendFormat("           ,'{0}'", NumeroCuentaBancaria)
+                .AppendFormat("           ,'{0}'", DuplicarComillas(NumeroCuentaBancaria))
             Else
                 .AppendFormat("           ,null")
             End If
             If Not String.IsNullOrEmpty(CuitCtaBancaria) Then
-                .AppendFormat("           ,'{0}'", CuitCtaBancaria)
+                .AppendFormat("           ,'{0}'", DuplicarComillas(CuitCtaBancaria))
             Else
                 .AppendFormat("           ,null")
             End If
             .AppendFormat("           ,{0}", GetStringFromBoolean(usaArchivoAImprimir2))
             .AppendFormat("           ,{0}", cantidadVisitas).AppendLine()
-            .AppendFormat("           ,'{0}'", BackupNroVersion).AppendLine()
+            .AppendFormat("           ,'{0}'", DuplicarComillas(BackupNroVersion)).AppendLine()
             .Append(")")
         End With
         Return c.ToString
@@ -868,20 +868,24 @@ Module Module1
         With c
             .Length = 0
             .AppendFormat("UPDATE Clientes ")
-            .AppendFormat("   SET  NombreCliente = '{0}'", nombreCliente).AppendLine()
-            .AppendLine("     , NombreDeFantasia = '" & nombreDeFantasia & "'")
-            .AppendLine("     , Direccion = '" & direccion & "'")
-            .AppendFormat("     ,DireccionAdicional = '{0}'", direccionAdicional)
+            .AppendFormat("   SET  NombreCliente = '{0}'", DuplicarComillas(nombreCliente)).AppendLine()
+            .AppendLine("     , NombreDeFantasia = '" & DuplicarComillas(nombreDeFantasia) & "'")
+            .AppendLine("     , Direccion = '" & DuplicarComillas(direccion) & "'")
+            .AppendFormat("     ,DireccionAdicional = '{0}'", DuplicarComillas(direccionAdicional))
             .AppendLine("     , IdLocalidad = " & idLocalidad & "")
-            .AppendLine("     , Telefono = '" & telefono & "'")
-            .AppendLine("     , FechaNacimiento = '" & ObtenerFecha(fechaNacimiento, False) & "'")
+            .AppendLine("     , Telefono = '" & DuplicarComillas(telefono) & "'")
+            If fechaNacimiento = #12:00:00 AM# Then
+                .AppendLine("     , FechaNacimiento = null")
+            Else
+                .AppendLine("     , FechaNacimiento = '" & ObtenerFecha(fechaNacimiento, False) & "'")
+            End If
             .AppendLine("     , NroOperacion = " & nroOperacion.ToString())
-            .AppendLine("     , CorreoElectronico = '" & correoElectronico & "'")
-            .AppendLine("     , Celular = '" & celular & "'")
-            .AppendLine("     , NombreTrabajo = '" & nombreTrabajo & "'")
-            .AppendLine("     , DireccionTrabajo = '" & direccionTrabajo & "'")
-            .AppendLine("     , TelefonoTrabajo = '" & telefonoTrabajo & "'")
-            .AppendLine("     , CorreoTrabajo = '" & correoTrabajo & "'")
+            .AppendLine("     , CorreoElectronico = '" & DuplicarComillas(correoElectronico) & "'")
+            .AppendLine("     , Celular = '" & DuplicarComillas(celular) & "'")
+            .AppendLine("     , NombreTrabajo = '" & DuplicarComillas(nombreTrabajo) & "'")
+            .AppendLine("     , DireccionTrabajo = '" & DuplicarComillas(direccionTrabajo) & "'")
+            .AppendLine("     , TelefonoTrabajo = '" & DuplicarComillas(telefonoTrabajo) & "'")
+            .AppendLine("     , CorreoTrabajo = '" & DuplicarComillas(correoTrabajo) & "'")
             If idLocalidadTrabajo > 0 Then
                 .AppendLine("     , IdLocalidadTrabajo = " & idLocalidadTrabajo.ToString)
             Else
@@ -900,19 +904,19 @@ Module Module1
             .AppendLine(", IdCategoria = " & idCategoria.ToString)
             .AppendLine(", IdCategoriaFiscal = " & idCategoriaFiscal.ToString)
             If cuit.Trim.Length > 0 Then
-                .AppendLine(", Cuit = '" & cuit & "' ")
+                .AppendLine(", Cuit = '" & DuplicarComillas(cuit) & "' ")
             Else
                 .AppendLine(", Cuit = NULL ")
             End If
-            .AppendLine(", TipoDocVendedor = '" & tipoDocVendedor & "' ")
-            .AppendLine(", NroDocVendedor = '" & nrodocVendedor & "' ")
+            .AppendLine(", TipoDocVendedor = '" & DuplicarComillas(tipoDocVendedor) & "' ")
+            .AppendLine(", NroDocVendedor = '" & DuplicarComillas(nrodocVendedor) & "' ")
             If observacion.Trim.Length > 0 Then
-                .AppendLine(", Observacion = '" & observacion & "' ")
+                .AppendLine(", Observacion = '" & DuplicarComillas(observacion) & "' ")
             Else
                 .AppendLine(", Observacion = NULL ")
             End If
             .AppendLine(", idListaPrecios = " & idListaPrecios.ToString())
-            .AppendLine(", IdZonaGeografica = '" & IdZonaGeografica & "'")
+            .AppendLine(", IdZonaGeografica = '" & DuplicarComillas(IdZonaGeografica) & "'")
             .AppendLine(", LimiteDeCredito = " & limiteDeCredito.ToString())
             If idSucursalAsociada > 0 Then
                 .AppendLine(", idSucursalAsociada = " & idSucursalAsociada.ToString)
@@ -922,7 +926,7 @@ Module Module1
             .AppendLine(", DescuentoRecargoPorc = " & descuentoRecargoPorc.ToString)
             .AppendLine(", Activo = '" & Activo.ToString & "'")
             If Not String.IsNullOrEmpty(IdTipoComprobante) Then
-                .AppendLine(", IdTipoComprobante = '" & IdTipoComprobante & "'")
+                .AppendLine(", IdTipoComprobante = '" & DuplicarComillas(IdTipoComprobante) & "'")
             Else
                 .AppendLine(", IdTipoComprobante = NULL ")
             End If
@@ -937,7 +941,7 @@ Module Module1
                 .AppendLine(", IdTransportista = NULL ")
             End If
             If Not String.IsNullOrEmpty(IngresosBrutos) Then
-                .AppendLine(", IngresosBrutos = '" & IngresosBrutos & "'")
+                .AppendLine(", IngresosBrutos = '" & DuplicarComillas(IngresosBrutos) & "'")
             Else
                 .AppendLine(", IngresosBrutos = NULL ")
             End If
@@ -981,17 +985,17 @@ Module Module1
                 .AppendLine(", AnioExension = NULL ")
             End If
             If Not String.IsNullOrEmpty(NroCertExension) And InscriptoIBStaFe Then
-                .AppendLine(", NroCertExension = '" & NroCertExension & "'")
+                .AppendLine(", NroCertExension = '" & DuplicarComillas(NroCertExension) & "'")
             Else
                 .AppendLine(", NroCertExension = NULL ")
             End If
             If Not String.IsNullOrEmpty(NroCertPropio) And InscriptoIBStaFe Then
-                .AppendLine(", NroCertPropio = '" & NroCertPropio & "'")
+                .AppendLine(", NroCertPropio = '" & DuplicarComillas(NroCertPropio) & "'")
             Else
                 .AppendLine(", NroCertPropio = NULL ")
             End If
             If nroDocCliente > 0 Then
-                .AppendFormat(" ,TipoDocCliente = '{0}'", tipoDocCliente).AppendLine()
+                .AppendFormat(" ,TipoDocCliente = '{0}'", DuplicarComillas(tipoDocCliente)).AppendLine()
                 .AppendFormat(" ,NroDocCliente = {0}", nroDocCliente.ToString).AppendLine()
             Else
                 .AppendFormat(", TipoDocCliente = NULL ")
@@ -1005,31 +1009,31 @@ Module Module1
                 .AppendFormat(", IdClienteCtaCte = NULL ")
             End If
 
-            .AppendLine(", paginaWeb = '" & paginaWeb & "'")
+            .AppendLine(", paginaWeb = '" & DuplicarComillas(paginaWeb) & "'")
             .AppendLine(", LimiteDiasVtoFactura = " & LimiteDiasVtoFactura.ToString)
             .AppendLine(", ModificarDatos = '" & ModificarDatos.ToString() & "'")
             .AppendLine(", EsResidente = '" & EsResidente.ToString() & "'")
-            .AppendLine(", CorreoAdministrativo = '" & CorreoAdministrativo & "'")
+            .AppendLine(", CorreoAdministrativo = '" & DuplicarComillas(CorreoAdministrativo) & "'")
             .AppendLine(", IdEstado = " & IdEstadoCliente.ToString())
 
             .AppendFormat(", IdCobrador = {0}", IdCobrador)
             .AppendFormat(", IdTipoCliente = {0}", IdTipoCliente)
-            .AppendFormat(", HoraInicio = '{0}'", HoraInicio)
-            .AppendFormat(", HoraFin = '{0}'", HoraFin)
-            .AppendFormat(", HoraInicio2 = '{0}'", HoraInicio2)
-            .AppendFormat(", HoraFin2 = '{0}'", HoraFin2)
-            .AppendFormat(", HoraSabInicio = '{0}'", HoraSabInicio)
-            .AppendFormat(", HoraSabFin = '{0}'", HoraSabFin)
-            .AppendFormat(", HoraSabInicio2 = '{0}'", HoraSabInicio2)
-            .AppendFormat(", HoraSabFin2 = '{0}'", HoraSabFin2)
-            .AppendFormat(", HoraDomInicio = '{0}'", HoraDomInicio)
-            .AppendFormat(", HoraDomFin = '{0}'", HoraDomFin)
-            .AppendFormat(", HoraDomInicio2 = '{0}'", HoraDomInicio2)
-            .AppendFormat(", HoraDomFin2 = '{0}'", HoraDomFin2)
+            .AppendFormat(", HoraInicio = '{0}'", DuplicarComillas(HoraInicio))
+            .AppendFormat(", HoraFin = '{0}'", DuplicarComillas(HoraFin))
+            .AppendFormat(", HoraInicio2 = '{0}'", DuplicarComillas(HoraInicio2))
+            .AppendFormat(", HoraFin2 = '{0}'", DuplicarComillas(HoraFin2))
+            .AppendFormat(", HoraSabInicio = '{0}'", DuplicarComillas(HoraSabInicio))
+            .AppendFormat(", HoraSabFin = '{0}'", DuplicarComillas(HoraSabFin))
+            .AppendFormat(", HoraSabInicio2 = '{0}'", DuplicarComillas(HoraSabInicio2))
+            .AppendFormat(", HoraSabFin2 = '{0}'", DuplicarComillas(HoraSabFin2))
+            .AppendFormat(", HoraDomInicio = '{0}'", DuplicarComillas(HoraDomInicio))
+            .AppendFormat(", HoraDomFin = '{0}'", DuplicarComillas(HoraDomFin))
+            .AppendFormat(", HoraDomInicio2 = '{0}'", DuplicarComillas(HoraDomInicio2))
+            .AppendFormat(", HoraDomFin2 = '{0}'", DuplicarComillas(HoraDomFin2))
             .AppendFormat(", HorarioCorrido = '{0}'", GetStringFromBoolean(HorarioCorrido))
             .AppendFormat(", HorarioCorridoSab = '{0}'", GetStringFromBoolean(HorarioCorridoSab))
             .AppendFormat(", HorarioCorridoDom = '{0}'", GetStringFromBoolean(HorarioCorridoDom))
-            .AppendFormat(", NroVersion = '{0}'", NroVersion)
+            .AppendFormat(", NroVersion = '{0}'", DuplicarComillas(NroVersion))
             If FechaActualizacionVersion.HasValue Then
                 .AppendFormat(", FechaActualizacionVersion = '{0}'", FechaActualizacionVersion.Value.ToString("yyyyMMdd HH:mm:ss"))
             Else
@@ -1050,20 +1054,20 @@ Module Module1
             Else
                 .AppendFormat(", VencimientoLicencia = null")
             End If
-            .AppendFormat(", BackupAutoCuenta = '{0}'", BackupAutoCuenta)
+            .AppendFormat(", BackupAutoCuenta = '{0}'", DuplicarComillas(BackupAutoCuenta))
             .AppendFormat(", BackupAutoConfig = {0}", GetStringFromBoolean(BackupAutoConfig))
 
-            .AppendFormat(", BackupNroVersion = '{0}'", BackupNroVersion)
+            .AppendFormat(", BackupNroVersion = '{0}'", DuplicarComillas(BackupNroVersion))
             .AppendFormat(", TienePreciosConIVA = {0}", GetStringFromBoolean(TienePreciosConIVA))
             .AppendFormat(", ConsultaPreciosConIVA = {0}", GetStringFromBoolean(ConsultaPreciosConIVA))
             .AppendFormat(", TieneServidorDedicado = {0}", GetStringFromBoolean(TieneServidorDedicado))
-            .AppendFormat(", MotorBaseDatos = '{0}'", MotorBaseDatos)
+            .AppendFormat(", MotorBaseDatos = '{0}'", DuplicarComillas(MotorBaseDatos))
             .AppendFormat(", CantidadDePCs = {0}", CantidadDePCs)
             .AppendFormat(", HorasCapacitacionPactadas = {0}", HorasCapacitacionPactadas)
             .AppendFormat(", HorasCapacitacionRealizadas = {0}", HorasCapacitacionRealizadas)
 
             If Not String.IsNullOrEmpty(CBU) Then
-                .AppendFormat("     ,CBU = '{0}'", CBU)
+                .AppendFormat("     ,CBU = '{0}'", DuplicarComillas(CBU))
             Else
                 .AppendFormat("     ,CBU = NULL")
             End If
@@ -1081,13 +1085,13 @@ Module Module1
             End If
 
             If Not String.IsNullOrEmpty(NumeroCuentaBancaria) Then
-                .AppendFormat("     ,NumeroCuentaBancaria = '{0}'", NumeroCuentaBancaria)
+                .AppendFormat("     ,NumeroCuentaBancaria = '{0}'", DuplicarComillas(NumeroCuentaBancaria))
             Else
                 .AppendFormat("     ,NumeroCuentaBancaria = NULL")
             End If
 
             If Not String.IsNullOrEmpty(CuitCtaBancaria) Then
-                .AppendFormat(" ,CuitCtaBancaria = '{0}'", CuitCtaBancaria)
+                .AppendFormat(" ,CuitCtaBancaria = '{0}'", DuplicarComillas(CuitCtaBancaria))
             Else
                 .AppendFormat(",CuitCtaBancaria = NULL ")
             End If
@@ -1188,22 +1192,22 @@ Module Module1
             .AppendLine("  " & idProveedor.ToString)
             .AppendLine("  ," & codigoProveedor.ToString)
             If nroDocProveedor > 0 Then
-                .AppendLine("  ,'" & tipoDocProveedor & "'")
+                .AppendLine("  ,'" & DuplicarComillas(tipoDocProveedor) & "'")
                 .AppendLine("  ," & nroDocProveedor.ToString)
             Else
                 .Append("  ,null")
                 .Append("  ,null")
             End If
-            .AppendLine("  ,'" & nombreProveedor & "'")
-            .AppendLine("  ,'" & direccionProveedor & "'")
+            .AppendLine("  ,'" & DuplicarComillas(nombreProveedor) & "'")
+            .AppendLine("  ,'" & DuplicarComillas(direccionProveedor) & "'")
             .AppendLine("  ," & idLocalidad.ToString)
-            .AppendLine("  ,'" & cuitProveedor & "'")
-            .AppendLine("  ,'" & telefonoProveedor & "'")
-            .AppendLine("  ,'" & faxProveedor & "'")
+            .AppendLine("  ,'" & DuplicarComillas(cuitProveedor) & "'")
+            .AppendLine("  ,'" & DuplicarComillas(telefonoProveedor) & "'")
+            .AppendLine("  ,'" & DuplicarComillas(faxProveedor) & "'")
             .AppendLine("  ," & idCategoriaFiscal.ToString)
-            .AppendLine("  ,'" & ingresosBrutos & "'")
-            .AppendLine("  ,'" & correoElectronico & "'")
-            .AppendLine("  ,'" & observacion & "'")
+            .AppendLine("  ,'" & DuplicarComillas(ingresosBrutos) & "'")
+            .AppendLine("  ,'" & DuplicarComillas(correoElectronico) & "'")
+            .AppendLine("  ,'" & DuplicarComillas(observacion) & "'")
             .AppendLine("  ," & idCategoria.ToString)
             .AppendLine("  ," & idRubroCompra.ToString)
             .AppendLine("  ," & idCuentaCaja.ToString)
@@ -1220,7 +1224,7 @@ Module Module1
                 .Append("  ,null")
             End If
             If Not String.IsNullOrEmpty(idTipoComprobante) Then
-                .Append(" ,'" & idTipoComprobante.ToString & "'")
+                .Append(" ,'" & DuplicarComillas(idTipoComprobante.ToString) & "'")
             Else
                 .AppendLine(",NULL ")
             End If
@@ -1263,7 +1267,7 @@ Module Module1
             Else
                 .Append("  ,NULL")
             End If
-            .AppendFormat("  ,'{0}'", nombreDeFantasia).AppendLine()
+            .AppendFormat("  ,'{0}'", DuplicarComillas(nombreDeFantasia)).AppendLine()
             .AppendFormat("  ,{0}", idCuentaBanco).AppendLine()
             .AppendFormat("  ,{0}", nivelAutorizacion)
             If fechaIndemnidad IsNot Nothing Then
@@ -1318,23 +1322,23 @@ Module Module1
         With c
             .AppendLine("UPDATE Proveedores")
             .AppendLine("   SET CodigoProveedor = " & codigoProveedor.ToString)
-            .AppendLine("     ,nombreProveedor = '" & nombreProveedor & "'")
-            .AppendLine("     ,direccionProveedor = '" & direccionProveedor & "'")
+            .AppendLine("     ,nombreProveedor = '" & DuplicarComillas(nombreProveedor) & "'")
+            .AppendLine("     ,direccionProveedor = '" & DuplicarComillas(direccionProveedor) & "'")
             .AppendLine("     ,idLocalidadProveedor = " & idLocalidad.ToString)
-            .AppendLine("     ,cuitProveedor = '" & cuitProveedor & "'")
+            .AppendLine("     ,cuitProveedor = '" & DuplicarComillas(cuitProveedor) & "'")
             If nroDocProveedor > 0 Then
-                .AppendLine("  ,tipoDocProveedor = '" & tipoDocProveedor & "'")
+                .AppendLine("  ,tipoDocProveedor = '" & DuplicarComillas(tipoDocProveedor) & "'")
                 .AppendLine("  ,nroDocProveedor = " & nroDocProveedor.ToString)
             Else
                 .Append("  ,tipoDocProveedor = null")
                 .Append("  ,nroDocProveedor = null")
             End If
-            .AppendLine("     ,telefonoProveedor = '" & telefonoProveedor & "'")
-            .AppendLine("     ,faxProveedor = '" & faxProveedor & "'")
+            .AppendLine("     ,telefonoProveedor = '" & DuplicarComillas(telefonoProveedor) & "'")
+            .AppendLine("     ,faxProveedor = '" & DuplicarComillas(faxProveedor) & "'")
             .AppendLine("     ,idCategoriaFiscal = " & idCategoriaFiscal.ToString)
-            .AppendLine("     ,IngresosBrutos = '" & ingresosBrutos & "'")
-            .AppendLine("     ,CorreoElectronico = '" & correoElectronico & "'")
-            .AppendLine("     ,observacion = '" & observacion & "'")
+            .AppendLine("     ,IngresosBrutos = '" & DuplicarComillas(ingresosBrutos) & "'")
+            .AppendLine("     ,CorreoElectronico = '" & DuplicarComillas(correoElectronico) & "'")
+            .AppendLine("     ,observacion = '" & DuplicarComillas(observacion) & "'")
             .AppendLine("     ,idCategoria = " & idCategoria.ToString)
             .AppendLine("     ,IdRubroCompra = " & idRubroCompra.ToString)
             .AppendLine("     ,idCuentaCaja = " & idCuentaCaja.ToString)
@@ -1351,7 +1355,7 @@ Module Module1
                 .Append("     ,IdRegimenGan = null")
             End If
             If Not String.IsNullOrEmpty(idTipoComprobante) Then
-                .AppendFormat("     ,IdTipoComprobante = '" & idTipoComprobante & "'")
+                .AppendFormat("     ,IdTipoComprobante = '" & DuplicarComillas(idTipoComprobante) & "'")
             Else
                 .Append("     ,IdTipoComprobante = null")
             End If
@@ -1394,7 +1398,7 @@ Module Module1
             Else
                 .Append("     ,IdCuentaContable = NULL")
             End If
-            .AppendFormat("    ,NombreDeFantasia = '{0}'", nombreDeFantasia).AppendLine()
+            .AppendFormat("    ,NombreDeFantasia = '{0}'", DuplicarComillas(nombreDeFantasia)).AppendLine()
             .AppendFormat("    ,IdCuentaBanco = {0}", idCuentaBanco).AppendLine()
             .AppendFormat("    ,NivelAutorizacion = {0}", nivelAutorizacion)
             If fechaIndemnidad IsNot Nothing Then
@@ -1420,7 +1424,7 @@ Module Module1
             .Append("ComisionPorVenta ")
             .Append(") VALUES (")
             .Append(idMarca & ", ")
-            .Append("'" & nombreMarca & "', ")
+            .Append("'" & DuplicarComillas(nombreMarca) & "', ")
             .Append(comisionPorVenta.ToString & ") ")
 
         End With
@@ -1435,7 +1439,7 @@ Module Module1
             .Append("UPDATE  ")
             .Append("Marcas  ")
             .Append("SET  ")
-            .Append("nombreMarca = '" & nombreMarca & "', ")
+            .Append("nombreMarca = '" & DuplicarComillas(nombreMarca) & "', ")
             .Append("ComisionPorVenta = " & comisionPorVenta.ToString)
             .Append(" WHERE ")
             .Append("idMarca = " & idMarca)
@@ -1479,12 +1483,12 @@ Module Module1
             .Append(" UHPorc5")
             .Append(") VALUES (")
             .Append(idRubro & ", ")
-            .Append("'" & nombreRubro & "', ")
+            .Append("'" & DuplicarComillas(nombreRubro) & "', ")
             If idActividad = 0 Then
                 .Append("null, ")
                 .Append("null,")
             Else
-                .Append("'" & idProvincia & "', ")
+                .Append("'" & DuplicarComillas(idProvincia) & "', ")
                 .Append(idActividad & ", ")
             End If
             .Append(comisionPorVenta.ToString & ",")
@@ -1509,7 +1513,7 @@ Module Module1
         Dim c As New System.Text.StringBuilder("")
         With c
             .Append("UPDATE Rubros ")
-            .Append("   SET nombreRubro = '" & nombreRubro & "'")
+            .Append("   SET nombreRubro = '" & DuplicarComillas(nombreRubro) & "'")
             .Append(" WHERE idRubro = " & idRubro)
         End With
         Return c.ToString
@@ -1520,7 +1524,7 @@ Module Module1
         Dim c As New System.Text.StringBuilder("")
         With c
             .Append("UPDATE SubRubros ")
-            .Append("   SET nombreSubRubro = '" & nombreSubRubro & "'")
+            .Append("   SET nombreSubRubro = '" & DuplicarComillas(nombreSubRubro) & "'")
             .Append(" WHERE idSubRubro = " & idSubRubro)
         End With
         Return c.ToString
@@ -1533,7 +1537,7 @@ Module Module1
         Dim c As New System.Text.StringBuilder("")
         With c
             .Append("INSERT INTO SubRubros (IdSubRubro, NombreSubRubro, DescuentoRecargo, IdRubro)").AppendLine()
-            .AppendFormat("         VALUES ({0}, '{1}', {2}, {3})", idSubRubro, nombreSubRubro, descuentoRecargo, idRubro)
+            .AppendFormat("         VALUES ({0}, '{1}', {2}, {3})", idSubRubro, DuplicarComillas(nombreSubRubro), descuentoRecargo, idRubro)
         End With
         Return c.ToString
     End Function
@@ -1550,7 +1554,7 @@ Module Module1
             .Append(" ,NombreRubro")
             .Append(" ) VALUES ( ")
             .Append(idRubro.ToString)
-            .Append(" ,'" & nombreRubro & "'")
+            .Append(" ,'" & DuplicarComillas(nombreRubro) & "'")
             .Append(" )")
         End With
         Return c.ToString
@@ -1731,11 +1735,11 @@ Module Module1
             .AppendLine(" ,Largo")
             .AppendLine(" ,DescRecProducto")
             .AppendLine(") VALUES (")
-            .AppendLine("  '" & idProducto & "'")
-            .AppendLine("  ,'" & nombreProducto & "'")
+            .AppendLine("  '" & DuplicarComillas(idProducto) & "'")
+            .AppendLine("  ,'" & DuplicarComillas(nombreProducto) & "'")
             If tamano > 0 And Not String.IsNullOrEmpty(idUnidadDeMedida) Then
                 .AppendLine("  ," & tamano.ToString & "")
-                .AppendLine("  ,'" & idUnidadDeMedida & "'")
+                .AppendLine("  ,'" & DuplicarComillas(idUnidadDeMedida) & "'")
             Else
                 .AppendLine("  ,null")
                 .AppendLine("  ,null")
@@ -1753,7 +1757,7 @@ Module Module1
                 .AppendLine("  ," & idSubRubro.ToString)
             End If
             .AppendLine(", " & mesesGarantia.ToString)
-            .AppendLine(", '" & idTipoImpuesto.ToString & "'")
+            .AppendLine(", '" & DuplicarComillas(idTipoImpuesto.ToString) & "'")
             .AppendLine(", " & alicuota.ToString)
             If Not alicuota2 < 0 AndAlso alicuota2 <> alicuota Then
                 .AppendLine(", " & alicuota2.ToString)
@@ -1767,12 +1771,12 @@ Module Module1
             If String.IsNullOrEmpty(codigoDeBarras) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & codigoDeBarras & "'")
+                .AppendLine("  ,'" & DuplicarComillas(codigoDeBarras) & "'")
             End If
             .AppendFormat(", {0}", GetStringFromBoolean(esServicio))
             .AppendFormat(", {0}", GetStringFromBoolean(publicarEnWeb))
 
-            .AppendLine(", '" & observacion & "'")
+            .AppendLine(", '" & DuplicarComillas(observacion) & "'")
             .AppendFormat(", {0}", GetStringFromBoolean(esCompuesto))
             .AppendFormat(", {0}", GetStringFromBoolean(descStockComp))
             .AppendFormat(", {0}", GetStringFromBoolean(esDeCompras))
@@ -1784,22 +1788,22 @@ Module Module1
             If String.IsNullOrEmpty(EquipoMarca) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & EquipoMarca & "'")
+                .AppendLine("  ,'" & DuplicarComillas(EquipoMarca) & "'")
             End If
             If String.IsNullOrEmpty(EquipoModelo) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & EquipoModelo & "'")
+                .AppendLine("  ,'" & DuplicarComillas(EquipoModelo) & "'")
             End If
             If String.IsNullOrEmpty(caractSII) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & caractSII & "'")
+                .AppendLine("  ,'" & DuplicarComillas(caractSII) & "'")
             End If
             If String.IsNullOrEmpty(numeroSerie) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & numeroSerie & "'")
+                .AppendLine("  ,'" & DuplicarComillas(numeroSerie) & "'")
             End If
             If anio = 0 Then
                 .AppendLine("  , NULL")
@@ -1817,18 +1821,18 @@ Module Module1
             If String.IsNullOrEmpty(idProductoMercosur) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & idProductoMercosur & "'")
+                .AppendLine("  ,'" & DuplicarComillas(idProductoMercosur) & "'")
             End If
             If String.IsNullOrEmpty(idProductoSecretaria) Then
                 .AppendLine("  , NULL")
             Else
-                .AppendLine("  ,'" & idProductoSecretaria & "'")
+                .AppendLine("  ,'" & DuplicarComillas(idProductoSecretaria) & "'")
             End If
             .AppendLine("  ," & GetStringFromBoolean(publicarListaDePreciosClientes))
             .AppendLine("  ," & GetStringFromBoolean(facturacionCantidadNegativa))
             .AppendLine("  ," & GetStringFromBoolean(solicitaEnvase))
             .AppendLine("  ," & GetStringFromBoolean(alertaDeCaja))
-            .AppendLine("  ,'" & nombreCorto & "'")
+            .AppendLine("  ,'" & DuplicarComillas(nombreCorto) & "'")
             .AppendLine("  ," & GetStringFromBoolean(esRetornable))
             .AppendLine(", " & orden.ToString)
             If IdProveedor > 0 Then
@@ -1836,13 +1840,13 @@ Module Module1
             Else
                 .AppendLine(", NULL ")
             End If
-            .AppendLine(", '" & CodigoLargoProducto & "'")
+            .AppendLine(", '" & DuplicarComillas(CodigoLargoProducto) & "'")
 
 
             If String.IsNullOrEmpty(ModalidadCodigoDeBarras) Or CodigoDeBarrasConPrecio = False Then
                 .AppendLine(", NULL ")
             Else
-                .AppendLine(", '" & ModalidadCodigoDeBarras & "'")
+                .AppendLine(", '" & DuplicarComillas(ModalidadCodigoDeBarras) & "'")
             End If
 
             .AppendLine(" ," & GetStringFromBoolean(EsObservacion) & ",")
@@ -1868,7 +1872,7 @@ Module Module1
                 .AppendLine(" , NULL")
             End If
             .AppendLine(" ," & ImporteImpuestoInterno.ToString)
-            .AppendLine(" ,'" & EsOferta.ToString & "'")
+            .AppendLine(" ,'" & DuplicarComillas(EsOferta.ToString) & "'")
             If IdCuentaComprasSecundaria.HasValue AndAlso IdCuentaComprasSecundaria.Value > 0 Then
                 .AppendLine(" , " & IdCuentaComprasSecundaria.Value.ToString)
             Else
@@ -1880,10 +1884,10 @@ Module Module1
             Else
                 .AppendLine(" , NULL")
             End If
-            .AppendFormat(" ,'{0}'", observacionCompras).AppendLine()
+            .AppendFormat(" ,'{0}'", DuplicarComillas(observacionCompras)).AppendLine()
             .AppendFormat(" ,{0}", GetStringFromBoolean(solicitaPrecioVentaPorTamano)).AppendLine()
             .AppendFormat(" ,{0}", espmm).AppendLine()
-            .AppendFormat(" ,'{0}'", espPulgadas).AppendLine()
+            .AppendFormat(" ,'{0}'", DuplicarComillas(espPulgadas)).AppendLine()
             .AppendFormat(" ,{0}", codigoSAE).AppendLine()
 
             If idProduccionProceso > 0 Then
@@ -1906,7 +1910,7 @@ Module Module1
             End If
 
             .AppendFormat(" ,'{0}'", porcImpuestoInterno.ToString).AppendLine()
-            .AppendFormat(",'{0}'", origenPorcImpInt.ToString).AppendLine()
+            .AppendFormat(",'{0}'", DuplicarComillas(origenPorcImpInt.ToString)).AppendLine()
 
             .AppendFormat(" ,{0}", GetStringFromBoolean(esCambiable)).AppendLine()
             .AppendFormat(" ,{0}", GetStringFromBoolean(esBonificable)).AppendLine()
@@ -2009,11 +2013,11 @@ Module Module1
             .Length = 0
             .AppendLine("UPDATE Productos SET ")
 
-            .AppendLine("  NombreProducto = '" & nombreProducto & "'")
-            .AppendLine(" , Nombrecorto = '" & nombreCorto & "'")
+            .AppendLine("  NombreProducto = '" & DuplicarComillas(nombreProducto) & "'")
+            .AppendLine(" , Nombrecorto = '" & DuplicarComillas(nombreCorto) & "'")
             If tamano > 0 And Not String.IsNullOrEmpty(idUnidadDeMedida) Then
                 .AppendLine("  ,Tamano = " & tamano.ToString)
-                .AppendLine("  ,IdUnidadDeMedida = '" & idUnidadDeMedida & "'")
+                .AppendLine("  ,IdUnidadDeMedida = '" & DuplicarComillas(idUnidadDeMedida) & "'")
             Else
                 .AppendLine("  ,Tamano = NULL")
                 .AppendLine("  ,IdUnidadDeMedida = null")
@@ -2031,7 +2035,7 @@ Module Module1
                 .AppendLine("  ,idSubRubro = " & idSubRubro.ToString)
             End If
             .AppendLine(", MesesGarantia = " & mesesGarantia.ToString)
-            .AppendLine(", IdTipoImpuesto = '" & idTipoImpuesto.ToString & "'")
+            .AppendLine(", IdTipoImpuesto = '" & DuplicarComillas(idTipoImpuesto.ToString) & "'")
             .AppendLine(", Alicuota = " & alicuota.ToString)
             If Not alicuota2 < 0 AndAlso alicuota2 <> alicuota Then
                 .AppendLine("  ,Alicuota2 = " & alicuota2.ToString).AppendLine()
@@ -2046,11 +2050,11 @@ Module Module1
             If String.IsNullOrEmpty(codigoDeBarras) Then
                 .AppendLine("  ,CodigoDeBarras = null")
             Else
-                .AppendLine("  ,CodigoDeBarras = '" & codigoDeBarras & "'")
+                .AppendLine("  ,CodigoDeBarras = '" & DuplicarComillas(codigoDeBarras) & "'")
             End If
             .AppendLine("  ,EsServicio = " & GetStringFromBoolean(esServicio))
             .AppendLine("  ,PublicarEnWeb = " & GetStringFromBoolean(publicarEnWeb))
-            .AppendLine("  ,Observacion = '" & observacion & "'")
+            .AppendLine("  ,Observacion = '" & DuplicarComillas(observacion) & "'")
             .AppendLine("  ,EsCompuesto = " & GetStringFromBoolean(esCompuesto))
             .AppendLine("  ,DescontarStockComponentes = " & GetStringFromBoolean(descStockComp))
             .AppendLine("  ,EsDeCompras = " & GetStringFromBoolean(esDeCompras))
@@ -2064,22 +2068,22 @@ Module Module1
             If String.IsNullOrEmpty(EquipoMarca) Then
                 .AppendLine("  ,EquipoMarca = null")
             Else
-                .AppendLine("  ,EquipoMarca = '" & EquipoMarca & "'")
+                .AppendLine("  ,EquipoMarca = '" & DuplicarComillas(EquipoMarca) & "'")
             End If
             If String.IsNullOrEmpty(EquipoModelo) Then
                 .AppendLine("  ,EquipoModelo = null")
             Else
-                .AppendLine("  ,EquipoModelo = '" & EquipoModelo & "'")
+                .AppendLine("  ,EquipoModelo = '" & DuplicarComillas(EquipoModelo) & "'")
             End If
             If String.IsNullOrEmpty(caractSII) Then
                 .AppendLine("  ,caractSII = null")
             Else
-                .AppendLine("  ,caractSII = '" & caractSII & "'")
+                .AppendLine("  ,caractSII = '" & DuplicarComillas(caractSII) & "'")
             End If
             If String.IsNullOrEmpty(numeroSerie) Then
                 .AppendLine("  ,numeroSerie = null")
             Else
-                .AppendLine("  ,numeroSerie = '" & numeroSerie & "'")
+                .AppendLine("  ,numeroSerie = '" & DuplicarComillas(numeroSerie) & "'")
             End If
             If anio = 0 Then
                 .AppendLine("  ,anio = null")
@@ -2094,8 +2098,8 @@ Module Module1
             Else
                 .AppendLine("  ,IdFormula = null ")
             End If
-            .AppendFormat("  ,IdProductoMercosur = '{0}'", idProductoMercosur).AppendLine()
-            .AppendFormat("  ,IdProductoSecretaria = '{0}'", idProductoSecretaria).AppendLine()
+            .AppendFormat("  ,IdProductoMercosur = '{0}'", DuplicarComillas(idProductoMercosur)).AppendLine()
+            .AppendFormat("  ,IdProductoSecretaria = '{0}'", DuplicarComillas(idProductoSecretaria)).AppendLine()
             .AppendLine("  ,publicarListaDePreciosClientes = " & GetStringFromBoolean(publicarListaDePreciosClientes))
             .AppendLine("  ,facturacionCantidadNegativa = " & GetStringFromBoolean(facturacionCantidadNegativa))
             .AppendLine("  ,solicitaEnvase = " & GetStringFromBoolean(solicitaEnvase))
@@ -2108,11 +2112,11 @@ Module Module1
             Else
                 .AppendLine("  ,IdProveedor = NULL")
             End If
-            .AppendLine("  ,CodigoLargoProducto = '" & CodigoLargoProducto & "'")
+            .AppendLine("  ,CodigoLargoProducto = '" & DuplicarComillas(CodigoLargoProducto) & "'")
             If String.IsNullOrEmpty(ModalidadCodigoDeBarras) Or CodigoDeBarrasConPrecio = False Then
                 .AppendLine("  ,ModalidadCodigoDeBarras = NULL")
             Else
-                .AppendLine("  ,ModalidadCodigoDeBarras = '" & ModalidadCodigoDeBarras & "'")
+                .AppendLine("  ,ModalidadCodigoDeBarras = '" & DuplicarComillas(ModalidadCodigoDeBarras) & "'")
             End If
             .AppendLine("  ,EsObservacion = " & GetStringFromBoolean(EsObservacion) & ",")
             .AppendLine("  UnidHasta1 = " & UnidHasta1.ToString & ", ")
@@ -2137,7 +2141,7 @@ Module Module1
                 .AppendLine("  ,IdCuentaVentas = NULL")
             End If
             .AppendLine("  ,ImporteImpuestoInterno = " & ImporteImpuestoInterno.ToString)
-            .AppendFormat("  ,EsOferta = '{0}'", EsOferta)
+            .AppendFormat("  ,EsOferta = '{0}'", DuplicarComillas(EsOferta))
             If IdCuentaComprasSecundaria.HasValue AndAlso IdCuentaComprasSecundaria.Value > 0 Then
                 .AppendLine("  ,IdCuentaComprasSecundaria = " & IdCuentaComprasSecundaria.Value.ToString)
             Else
@@ -2149,10 +2153,10 @@ Module Module1
             Else
                 .AppendLine("  ,idCentroCosto = NULL")
             End If
-            .AppendFormat("  ,ObservacionCompras = '{0}'", observacionCompras).AppendLine()
+            .AppendFormat("  ,ObservacionCompras = '{0}'", DuplicarComillas(observacionCompras)).AppendLine()
             .AppendFormat("  ,SolicitaPrecioVentaPorTamano = {0}", GetStringFromBoolean(solicitaPrecioVentaPorTamano)).AppendLine()
             .AppendFormat("  ,Espmm = {0}", espmm).AppendLine()
-            .AppendFormat("  ,EspPulgadas = '{0}'", espPulgadas).AppendLine()
+            .AppendFormat("  ,EspPulgadas = '{0}'", DuplicarComillas(espPulgadas)).AppendLine()
             .AppendFormat("  ,CodigoSAE = {0}", codigoSAE).AppendLine()
             If idProduccionProceso > 0 Then
                 .AppendFormat("  ,IdProduccionProceso = {0}", idProduccionProceso).AppendLine()
@@ -2173,7 +2177,7 @@ Module Module1
                 .AppendLine("  ,IdSubSubRubro = NULL")
             End If
             .AppendFormat("  ,PorcImpuestoInterno = '{0}'", porcImpuestoInterno.ToString).AppendLine()
-            .AppendFormat("  ,OrigenPorcImpInt = '{0}'", origenPorcImpInt.ToString).AppendLine()
+            .AppendFormat("  ,OrigenPorcImpInt = '{0}'", DuplicarComillas(origenPorcImpInt.ToString)).AppendLine()
             .AppendFormat("  ,EsCambiable = {0}", GetStringFromBoolean(esCambiable)).AppendLine()
             .AppendFormat("  ,EsBonificable = {0}", GetStringFromBoolean(esBonificable)).AppendLine()
 
@@ -2182,7 +2186,7 @@ Module Module1
             .AppendLine("  ,Largo = " & Largo.ToString)
             .AppendFormat("  ,DescRecProducto = {0}", descRecProducto).AppendLine()
 
-            .AppendFormat(" WHERE IdProducto = '{0}'", idProducto)
+            .AppendFormat(" WHERE IdProducto = '{0}'", DuplicarComillas(idProducto))
         End With
         Return c.ToString
     End Function
@@ -2219,7 +2223,7 @@ Module Module1
             .AppendLine("           ,DescuentoRecargoPorc5")
             .AppendLine("           ,DescuentoRecargoPorc6)")
             .AppendFormat("  VALUES ('{0}', {1}, '{2}', {3}, {4}, {5}, {6}, {7}, {8}, {9})", _
-                IdProducto, IdProveedor, CodigoProductoProveedor, PrecioFabrica, _
+                DuplicarComillas(IdProducto), IdProveedor, DuplicarComillas(CodigoProductoProveedor), PrecioFabrica, _
                 DescuentoRecargoPorc1, DescuentoRecargoPorc2, DescuentoRecargoPorc3, _
                 DescuentoRecargoPorc4, DescuentoRecargoPorc5, DescuentoRecargoPorc6)
         End With
@@ -2249,7 +2253,7 @@ Module Module1
             .Length = 0
 
             .AppendLine("UPDATE ProductosProveedores SET")
-            .AppendFormat("     CodigoProductoProveedor = '{0}'", CodigoProductoProveedor).AppendLine()
+            .AppendFormat("     CodigoProductoProveedor = '{0}'", DuplicarComillas(CodigoProductoProveedor)).AppendLine()
             .AppendFormat("    ,UltimoPrecioFabrica = {0}", PrecioFabrica).AppendLine()
             .AppendFormat("    ,DescuentoRecargoPorc1 = {0}", DescuentoRecargoPorc1).AppendLine()
             .AppendFormat("    ,DescuentoRecargoPorc2 = {0}", DescuentoRecargoPorc2).AppendLine()
@@ -2257,7 +2261,7 @@ Module Module1
             .AppendFormat("    ,DescuentoRecargoPorc4 = {0}", DescuentoRecargoPorc4).AppendLine()
             .AppendFormat("    ,DescuentoRecargoPorc5 = {0}", DescuentoRecargoPorc5).AppendLine()
             .AppendFormat("    ,DescuentoRecargoPorc6 = {0}", DescuentoRecargoPorc6).AppendLine()
-            .AppendFormat(" WHERE IdProducto = '{0}'", IdProducto).AppendLine()
+            .AppendFormat(" WHERE IdProducto = '{0}'", DuplicarComillas(IdProducto)).AppendLine()
             .AppendFormat("   AND IdProveedor = {0}", IdProveedor).AppendLine()
         End With
 
@@ -2301,7 +2305,7 @@ Module Module1
             .AppendLine("  ,StockFuturoReservado ")
             .AppendLine("   ) ")
             .AppendLine("   VALUES(")
-            .AppendLine("   '" & idProducto & "'")
+            .AppendLine("   '" & DuplicarComillas(idProducto) & "'")
             .AppendLine("   ," & idSucursal.ToString())
             .AppendLine("   ," & precioFabrica.ToString)
             .AppendLine("   ," & precioCosto.ToString)
@@ -2310,9 +2314,9 @@ Module Module1
             .AppendLine("   ," & puntoDePedido.ToString)
             .AppendLine("   ," & stockMinimo.ToString)
             .AppendLine("   ," & stockMaximo.ToString)
-            .AppendLine("   ,'" & usuario & "'")
+            .AppendLine("   ,'" & DuplicarComillas(usuario) & "'")
             .AppendLine("   ,'" & ObtenerFecha(Date.Now, True) & "'")
-            .AppendLine("   ,'" & ubicacion & "'")
+            .AppendLine("   ,'" & DuplicarComillas(ubicacion) & "'")
             .AppendLine("   ," & stockReservado.ToString)
             .AppendLine("   ," & stockDefectuoso.ToString)
             .AppendLine("   ," & stockFuturo.ToString)
@@ -2347,14 +2351,14 @@ Module Module1
             .AppendLine("   ,PuntoDePedido = " & puntoDePedido.ToString)
             .AppendLine("   ,StockMinimo = " & stockMinimo.ToString)
             .AppendLine("   ,StockMaximo = " & stockMaximo.ToString)
-            .AppendLine("   ,Usuario = '" & usuario & "'")
+            .AppendLine("   ,Usuario = '" & DuplicarComillas(usuario) & "'")
             .AppendLine("   ,FechaActualizacion = '" & ObtenerFecha(Date.Now, True) & "'")
-            .AppendLine("   ,Ubicacion = '" & ubicacion & "'")
+            .AppendLine("   ,Ubicacion = '" & DuplicarComillas(ubicacion) & "'")
             .AppendLine("   ,StockReservado = " & stockReservado.ToString)
             .AppendLine("   ,StockDefectuoso = " & stockDefectuoso.ToString)
             .AppendLine("   ,StockFuturo = " & stockFuturo.ToString)
             .AppendLine("   ,StockFuturoReservado = " & stockFuturoReservado.ToString)
-            .AppendLine(" WHERE IdProducto = '" & idProducto & "'")
+            .AppendLine(" WHERE IdProducto = '" & DuplicarComillas(idProducto) & "'")
             .AppendLine("   AND IdSucursal = " & idSucursal)
         End With
         Return c.ToString
@@ -2386,12 +2390,12 @@ Module Module1
             .Append("           ,FechaActualizacion")
             .Append("           ,Usuario)")
             .Append("     VALUES (")
-            .AppendFormat("           '{0}'", idProducto)
+            .AppendFormat("           '{0}'", DuplicarComillas(idProducto))
             .AppendFormat("           ,{0}", idSucursal)
             .AppendFormat("           ,{0}", idListaPrecios)
             .AppendFormat("           ,{0}", precioVenta)
             .AppendFormat("           ,'{0}'", ObtenerFecha(fechaActualizacion, True))
-            .AppendFormat("           ,'{0}'", usuario)
+            .AppendFormat("           ,'{0}'", DuplicarComillas(usuario))
             .Append(")")
         End With
         Return c.ToString
@@ -2419,8 +2423,8 @@ Module Module1
             .Append("   SET ")
             .AppendFormat("      PrecioVenta = {0}", precioVenta)
             .AppendFormat("      ,FechaActualizacion = '{0}'", ObtenerFecha(fechaActualizacion, True))
-            .AppendFormat("      ,Usuario = '{0}'", usuario)
-            .AppendFormat(" WHERE IdProducto = '{0}'", idProducto)
+            .AppendFormat("      ,Usuario = '{0}'", DuplicarComillas(usuario))
+            .AppendFormat(" WHERE IdProducto = '{0}'", DuplicarComillas(idProducto))
             .AppendFormat("   AND IdSucursal = {0}", idSucursal)
             .AppendFormat("   AND IdListaPrecios = {0}", idListaPrecios)
 
@@ -2551,13 +2555,13 @@ Module Module1
             .Append(") VALUES (")
 
             .Append(idTransportista.ToString & ", ")
-            .Append("'" & nombreTransportista & "', ")
-            .Append("'" & direccionTransportista & "', ")
+            .Append("'" & DuplicarComillas(nombreTransportista) & "', ")
+            .Append("'" & DuplicarComillas(direccionTransportista) & "', ")
             .Append(idLocalidad.ToString & ", ")
-            .Append("'" & cuit & "', ")
-            .Append("'" & telefono & "', ")
+            .Append("'" & DuplicarComillas(cuit) & "', ")
+            .Append("'" & DuplicarComillas(telefono) & "', ")
             .Append(idCategoriaFiscal.ToString & ", ")
-            .Append("'" & observacion & "') ")
+            .Append("'" & DuplicarComillas(observacion) & "') ")
 
 
         End With
@@ -2577,13 +2581,13 @@ Module Module1
             .Length = 0
             .Append("UPDATE Transportistas SET ")
 
-            .Append("nombreTransportista = '" & nombre & "', ")
-            .Append("direccionTransportista = '" & direccion & "', ")
+            .Append("nombreTransportista = '" & DuplicarComillas(nombre) & "', ")
+            .Append("direccionTransportista = '" & DuplicarComillas(direccion) & "', ")
             .Append("idLocalidadTransportista = " & idLocalidad.ToString & ", ")
-            .Append("cuitTransportista = '" & cuit & "', ")
-            .Append("telefonoTransportista = '" & telefono & "', ")
+            .Append("cuitTransportista = '" & DuplicarComillas(cuit) & "', ")
+            .Append("telefonoTransportista = '" & DuplicarComillas(telefono) & "', ")
             .Append("idCategoriaFiscalTransportista = " & idCategoriaFiscal.ToString() & ", ")
-            .Append("observacion = '" & observacion & "'")
+            .Append("observacion = '" & DuplicarComillas(observacion) & "'")
 
             .Append("WHERE idTransportista = " & idTransportista.ToString)
         End With
@@ -2600,8 +2604,8 @@ Module Module1
             .Append("NombreZonaGeografica ")
             .Append(") VALUES (")
 
-            .Append("'" & IdZonaGeografica & "', ")
-            .Append("'" & NombreZonaGeografica & "')")
+            .Append("'" & DuplicarComillas(IdZonaGeografica) & "', ")
+            .Append("'" & DuplicarComillas(NombreZonaGeografica) & "')")
 
         End With
         Return c.ToString
@@ -2613,9 +2617,9 @@ Module Module1
             .Append("UPDATE  ")
             .Append("ZonasGeograficas ")
             .Append("SET  ")
-            .Append("NombreZonaGeografica = '" & NombreZonaGeografica & "'")
+            .Append("NombreZonaGeografica = '" & DuplicarComillas(NombreZonaGeografica) & "'")
             .Append("WHERE ")
-            .Append("IdZonaGeografica = '" & IdZonaGeografica & "'")
+            .Append("IdZonaGeografica = '" & DuplicarComillas(IdZonaGeografica) & "'")
         End With
         Return c.ToString
     End Function
@@ -2646,12 +2650,12 @@ Module Module1
             .Append(")")
             .Append("     VALUES (")
             .AppendFormat("           {0}", idListaPrecios)
-            .AppendFormat("           ,'{0}'", nombreListaPrecios)
+            .AppendFormat("           ,'{0}'", DuplicarComillas(nombreListaPrecios))
             .AppendFormat("           ,'{0}'", ObtenerFecha(fechaVigencia, True))
             .AppendFormat("           ,{0}", DescRecarPorc)
             .AppendFormat("           ,{0}", Orden)
             .AppendFormat("           ,'{0}'", Activa)
-            .AppendFormat("           ,'{0}'", nombreCortoListaPrecios)
+            .AppendFormat("           ,'{0}'", DuplicarComillas(nombreCortoListaPrecios))
             If idFormasPago > 0 Then
                 .AppendFormat("           ,{0}", idFormasPago)
             Else
@@ -2678,12 +2682,12 @@ Module Module1
         With c
             .Append("UPDATE ListasDePrecios SET ")
 
-            .AppendFormat("      NombreListaPrecios = '{0}'", nombreListaPrecios)
+            .AppendFormat("      NombreListaPrecios = '{0}'", DuplicarComillas(nombreListaPrecios))
             .AppendFormat("      ,FechaVigencia = '{0}'", ObtenerFecha(fechaVigencia, True))
             .AppendFormat("      ,DescuentoRecargoPorc = {0}", DescRecarPorc)
             .AppendFormat("      ,Orden = {0}", Orden)
             .AppendFormat("      ,Activa = '{0}'", Activa)
-            .AppendFormat("      ,NombreCortoListaPrecios = '{0}'", nombreCortoListaPrecios)
+            .AppendFormat("      ,NombreCortoListaPrecios = '{0}'", DuplicarComillas(nombreCortoListaPrecios))
 
             If idFormasPago > 0 Then
                 .AppendFormat("      ,IdFormasPago = {0}", idFormasPago)
@@ -2768,6 +2772,20 @@ Module Module1
     Public Function GetStringFromBoolean(ByVal valor As Boolean) As String
 
         Return If(valor, "1", "0")
+
+    End Function
+
+    'Un valor sin indicar va como NULL
+    Public Function GetStringFromBoolean(ByVal valor As Boolean?) As String
+
+        Return If(valor.HasValue, GetStringFromBoolean(valor.Value), "NULL")
+
+    End Function
+
+    'Texto para ir entre comillas simples en el SQL: cada comilla simple va duplicada
+    Private Function DuplicarComillas(ByVal texto As String) As String
+
+        Return Replace(texto, "'", "''")
 
     End Function
 

@@ -11,11 +11,11 @@ Friend Module Escenario
     Const FilasXevra As String = "
 INSERT INTO Rubro VALUES (1, 'Herramientas'), (2, 'Bulonería');
 INSERT INTO Subrubro VALUES (10, 'Martillos', 1), (11, 'Tornillos', 2);
-INSERT INTO Producto VALUES ('P1', 'Martillo', 1, 10, 0.5, 'KG', 150.5, 250, 12), ('P2', 'Tornillo', 2, 11, NULL, NULL, 3, 5.25, 400);
+INSERT INTO Producto VALUES ('P1', 'Martillo', 1, 10, 0.5, 'KG', 150.5, 250, 12), ('P2', 'Tornillo D''Angelo', 2, 11, NULL, NULL, 3, 5.25, 400);
 INSERT INTO Ciudad VALUES (1, 'Rosario', 341), (2, 'Santa Fe', 342);
 INSERT INTO Clientes VALUES (100, 'Juan O''Brien', 'San Martín 123', '341-555', '20-1', 1), (101, 'Ana', NULL, NULL, NULL, 2),
                             (102, 'Sin ciudad', 'x', 'y', 'z', 99);
-INSERT INTO Proveedores VALUES (200, 'Bulonera SA', 'Ruta 9', '341-9', '30-2', 2), (201, 'Sin ciudad', 'a', 'b', 'c', 77);"
+INSERT INTO Proveedores VALUES (200, 'Bulonera D''Alessio', 'Ruta 9', '341-9', '30-2', 2), (201, 'Sin ciudad', 'a', 'b', 'c', 77);"
 
     Function NuevaCarpeta() As String
         Dim carpeta As String = IO.Path.Combine(IO.Path.GetTempPath(), "mellelix-" & Guid.NewGuid().ToString("N"))
@@ -55,6 +55,16 @@ INSERT INTO Proveedores VALUES (200, 'Bulonera SA', 'Ruta 9', '341-9', '30-2', 2
     ' Each row as its values joined by "|", to compare with what a test expects.
     Function Filas(ByVal archivo As String, ByVal sql As String) As String()
         Return Consultar(archivo, sql).Rows.Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray)).ToArray()
+    End Function
+
+    ' The SQL of a Module1 builder, with each argument at its type's default (an empty text, Nothing
+    ' for a nullable) but those named in valores.
+    Function Sentencia(ByVal builder As String, ByVal valores As Dictionary(Of String, Object)) As String
+        Dim metodo As Reflection.MethodInfo = GetType(Migrador).Assembly.GetType("MelleLix.Module1").GetMethod(builder)
+        Return CStr(metodo.Invoke(Nothing, metodo.GetParameters().Select(
+            Function(p) If(valores.ContainsKey(p.Name), valores(p.Name),
+                           If(p.ParameterType Is GetType(String), String.Empty,
+                              If(Nullable.GetUnderlyingType(p.ParameterType) Is Nothing, Activator.CreateInstance(p.ParameterType), Nothing)))).ToArray()))
     End Function
 
     ' Opens the main form, with the destination server pointed at the folder's SQLEXPRESS.

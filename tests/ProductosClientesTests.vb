@@ -8,7 +8,7 @@ Public Class ProductosClientesTests
     Public Sub TodoMigraProductosCostoStockYPrecio()
         Dim carpeta As String = NuevaCarpeta()
         MigrarSinDialogo(carpeta, Function(f) f.tbpProductos)
-        Assert.Equal({"P1|Martillo|0.5|KG|1|10", "P2|Tornillo|||2|11"}, Filas(Siga(carpeta), Productos))
+        Assert.Equal({"P1|Martillo|0.5|KG|1|10", "P2|Tornillo D'Angelo|||2|11"}, Filas(Siga(carpeta), Productos))
         Assert.Equal({"P1|1|150.5|12", "P2|1|3|400"}, Filas(Siga(carpeta), Sucursales))
         Assert.Equal({"P1|1|1|250", "P2|1|1|5.25"}, Filas(Siga(carpeta), Precios))
     End Sub
@@ -20,7 +20,7 @@ Public Class ProductosClientesTests
                                       f.rdbProductos.Checked = True
                                       Return f.tbpProductos
                                   End Function)
-        Assert.Equal({"P1|Martillo|0.5|KG|1|10", "P2|Tornillo|||2|11"}, Filas(Siga(carpeta), Productos))
+        Assert.Equal({"P1|Martillo|0.5|KG|1|10", "P2|Tornillo D'Angelo|||2|11"}, Filas(Siga(carpeta), Productos))
         Assert.Empty(Filas(Siga(carpeta), Sucursales))
         Assert.Empty(Filas(Siga(carpeta), Precios))
     End Sub
@@ -59,7 +59,7 @@ Public Class ProductosClientesTests
     Public Sub MigraProveedoresConLaLocalidadDeSuCiudad()
         Dim carpeta As String = NuevaCarpeta()
         MigrarSinDialogo(carpeta, Function(f) f.tbpProveedores)
-        Assert.Equal({"200|Bulonera SA|Ruta 9|342|341-9|30-2"},
+        Assert.Equal({"200|Bulonera D'Alessio|Ruta 9|342|341-9|30-2"},
                      Filas(Siga(carpeta), "SELECT IdProveedor, NombreProveedor, DireccionProveedor, IdLocalidadProveedor, TelefonoProveedor, CuitProveedor FROM Proveedores"))
     End Sub
 

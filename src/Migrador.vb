@@ -164,23 +164,15 @@ Public Class Migrador
 
     Sub Execute(ByVal sp As String, ByVal type As System.Data.CommandType)
 
-        Dim ExecuteReturn As Integer
-
         Try
             ' The connection is opened only when needed and is left open afterwards.
             If myConnection.State <> ConnectionState.Open Then
                 myConnection.Open()
             End If
 
-
-            Dim myDataAdapter As Common.DbDataAdapter
-            Dim myDataSet As DataSet
-
-            myDataAdapter = myProvider.CreateDataAdapter()
             ' Runs the command that LoadParameter filled, so its parameters go with it; each call
             ' leaves no command behind, and the next one starts anew.
             If myCommand Is Nothing Then myCommand = myProvider.CreateCommand()
-            myDataSet = New DataSet
 
             myCommand.Connection = myConnection
             If myTransaction IsNot Nothing Then myCommand.Transaction = myTransaction
@@ -188,7 +180,7 @@ Public Class Migrador
             myCommand.CommandType = type
             myCommand.CommandText = sp
 
-            ExecuteReturn = myCommand.ExecuteNonQuery()
+            myCommand.ExecuteNonQuery()
 
         Catch ex As Exception
             Throw ex

@@ -33,8 +33,7 @@ Public Class DBF
     ''' </summary>
     Public Function GetInfo(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
@@ -49,8 +48,7 @@ Public Class DBF
 
     Public Function GetMarcas(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
 
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -64,8 +62,7 @@ Public Class DBF
 
     Public Function GetRubros(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
 
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -78,8 +75,7 @@ Public Class DBF
 
     Public Function GetCategorias(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
 
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -93,8 +89,7 @@ Public Class DBF
 
     Public Function GetProductos(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
 
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -108,13 +103,11 @@ Public Class DBF
 
     Public Function GetProductosPrecios() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "listap_venta.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             ' The column list is fixed, so the table has exactly these five columns whatever else
             ' listap_venta holds.
-            _oleDBCommand.CommandText = String.Format("SELECT CODLISTA, CODSTO, PU, CODMON, CStr(ULTIMO_CAMBIO) as ULTIMO_CAMBIO FROM listap_venta")
+            _oleDBCommand.CommandText = "SELECT CODLISTA, CODSTO, PU, CODMON, CStr(ULTIMO_CAMBIO) as ULTIMO_CAMBIO FROM listap_venta"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)
@@ -125,12 +118,10 @@ Public Class DBF
 
     Public Function GetProductosProveedores() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "AR001.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             ' Only the six listed AR001 columns are loaded.
-            _oleDBCommand.CommandText = String.Format("SELECT cod_arti, des0_arti, fuac_arti, pcoa_arti, ulp_arti, cap_arti FROM AR001")
+            _oleDBCommand.CommandText = "SELECT cod_arti, des0_arti, fuac_arti, pcoa_arti, ulp_arti, cap_arti FROM AR001"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)
@@ -146,8 +137,7 @@ Public Class DBF
     ''' </summary>
     Public Function GetLocalidades(ByVal idCiudad As Integer) As Integer
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM Ciudad where ciu_idCiudad = {0}", idCiudad)
 
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -161,8 +151,7 @@ Public Class DBF
 
     Public Function GetProvincias(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion2)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
 
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -176,8 +165,7 @@ Public Class DBF
 
     Public Function GetEmpleados(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion2)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]", nombreArchivo)
 
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
@@ -191,9 +179,7 @@ Public Class DBF
 
     Public Function GetClientes(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
 
             ' The INNER JOIN keeps only customers whose ciu_idCiudad matches a row in Ciudad. The
             ' name appears unbracketed in the ON clause, so it must be a plain identifier with no
@@ -211,12 +197,9 @@ Public Class DBF
 
     Public Function GetZonas() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "zonas.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-
-            _oleDBCommand = cmd
-            _oleDBCommand.CommandText = String.Format("SELECT * FROM zonas")
+            _oleDBCommand = connection.CreateCommand
+            _oleDBCommand.CommandText = "SELECT * FROM zonas"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)
@@ -228,8 +211,7 @@ Public Class DBF
 
     Public Function GetProveedores(ByVal nombreArchivo As String) As DataTable
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
             ' Same rule as for customers, joined through prv_idCiudad: suppliers with no matching
             ' city are left out of the result.
             _oleDBCommand.CommandText = String.Format("SELECT * FROM [{0}]  INNER JOIN Ciudad ON Ciudad.ciu_idCiudad = {0}.prv_idCiudad ", nombreArchivo)
@@ -245,12 +227,10 @@ Public Class DBF
 
     Public Function GetListaPrecios() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "lista_nombre.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
 
-            _oleDBCommand.CommandText = String.Format("SELECT * FROM lista_nombre")
+            _oleDBCommand.CommandText = "SELECT * FROM lista_nombre"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)
@@ -262,12 +242,10 @@ Public Class DBF
 
     Public Function GetTiposClientes() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "rubrocomercial.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
+            _oleDBCommand = connection.CreateCommand
 
-            _oleDBCommand.CommandText = String.Format("SELECT * FROM rubrocomercial")
+            _oleDBCommand.CommandText = "SELECT * FROM rubrocomercial"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)
@@ -279,11 +257,9 @@ Public Class DBF
 
     Public Function GetProductosMarcasRubros() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "stock_caracter.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
-            _oleDBCommand.CommandText = String.Format("SELECT * FROM stock_caracter")
+            _oleDBCommand = connection.CreateCommand
+            _oleDBCommand.CommandText = "SELECT * FROM stock_caracter"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)
@@ -295,11 +271,9 @@ Public Class DBF
 
     Public Function GetTransportes() As DataTable
         Dim rutaCorta As String = GetShortPathName(Path.Combine(_carpeta, "AR006.DBF"))
-        Dim nombreArchivo As String = Path.GetFileName(rutaCorta)
         Using connection As New OleDbConnection(_cadenaConexion1)
-            Dim cmd As OleDbCommand = connection.CreateCommand
-            _oleDBCommand = cmd
-            _oleDBCommand.CommandText = String.Format("SELECT * FROM AR006")
+            _oleDBCommand = connection.CreateCommand
+            _oleDBCommand.CommandText = "SELECT * FROM AR006"
             Dim adaptador = New OleDbDataAdapter(_oleDBCommand)
             Dim datatable As New DataTable
             adaptador.Fill(datatable)

@@ -578,7 +578,7 @@ Module Module1
                 .Append("null, ")
             End If
             .Append(" " & idCategoria & ", ")
-            .Append(" " & CInt(idCategoriaFiscal) & ", ")
+            .Append(" " & idCategoriaFiscal & ", ")
             .Append(" '" & DuplicarComillas(cuit) & "', ")
             .Append(" '" & DuplicarComillas(tipoDocVendedor) & "', ")
             .Append(" '" & DuplicarComillas(nrodocVendedor) & "', ")

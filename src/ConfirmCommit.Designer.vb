@@ -27,7 +27,7 @@ Partial Class ConfirmCommit
         Me.Cancel_Button = New System.Windows.Forms.Button()
         Me.lblErrorMessage = New System.Windows.Forms.Label()
         Me.lblQuestionMessage = New System.Windows.Forms.Label()
-        Me.Label3 = New System.Windows.Forms.Label()
+        Me.lblErrores = New System.Windows.Forms.Label()
         Me.txtErrorMessage = New System.Windows.Forms.TextBox()
         Me.TableLayoutPanel1.SuspendLayout()
         Me.SuspendLayout()
@@ -86,14 +86,14 @@ Partial Class ConfirmCommit
         Me.lblQuestionMessage.TabIndex = 1
         Me.lblQuestionMessage.Text = "¿ Desea realizar igualmente la actualizacion de los {0} registros migrados ?"
         '
-        'Label3
+        'lblErrores
         '
-        Me.Label3.AutoSize = True
-        Me.Label3.Location = New System.Drawing.Point(12, 62)
-        Me.Label3.Name = "Label3"
-        Me.Label3.Size = New System.Drawing.Size(40, 13)
-        Me.Label3.TabIndex = 2
-        Me.Label3.Text = "Errores"
+        Me.lblErrores.AutoSize = True
+        Me.lblErrores.Location = New System.Drawing.Point(12, 62)
+        Me.lblErrores.Name = "lblErrores"
+        Me.lblErrores.Size = New System.Drawing.Size(40, 13)
+        Me.lblErrores.TabIndex = 2
+        Me.lblErrores.Text = "Errores"
         '
         'txtErrorMessage
         '
@@ -113,7 +113,7 @@ Partial Class ConfirmCommit
         Me.CancelButton = Me.Cancel_Button
         Me.ClientSize = New System.Drawing.Size(435, 315)
         Me.Controls.Add(Me.txtErrorMessage)
-        Me.Controls.Add(Me.Label3)
+        Me.Controls.Add(Me.lblErrores)
         Me.Controls.Add(Me.lblQuestionMessage)
         Me.Controls.Add(Me.lblErrorMessage)
         Me.Controls.Add(Me.TableLayoutPanel1)
@@ -134,7 +134,7 @@ Partial Class ConfirmCommit
     Friend WithEvents Cancel_Button As System.Windows.Forms.Button
     Friend WithEvents lblErrorMessage As System.Windows.Forms.Label
     Friend WithEvents lblQuestionMessage As System.Windows.Forms.Label
-    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents lblErrores As System.Windows.Forms.Label
     Friend WithEvents txtErrorMessage As System.Windows.Forms.TextBox
 
 End Class

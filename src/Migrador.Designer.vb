@@ -26,14 +26,14 @@ Partial Class Migrador
         Me.tbcPrincipal = New System.Windows.Forms.TabControl()
         Me.tbpRubros = New System.Windows.Forms.TabPage()
         Me.stsEstadoRubros = New System.Windows.Forms.StatusStrip()
-        Me.tssInfoMarcas = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.tspBarraMarcas = New System.Windows.Forms.ToolStripProgressBar()
+        Me.tssInfoRubros = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tspBarraRubros = New System.Windows.Forms.ToolStripProgressBar()
         Me.tssRegistrosRubros = New System.Windows.Forms.ToolStripStatusLabel()
         Me.dgvRubros = New System.Windows.Forms.DataGridView()
         Me.tbpSubRubro = New System.Windows.Forms.TabPage()
         Me.stsEstadoSubRubros = New System.Windows.Forms.StatusStrip()
-        Me.ToolStripStatusLabel1 = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.ToolStripProgressBar1 = New System.Windows.Forms.ToolStripProgressBar()
+        Me.tssInfoSubRubros = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.tspBarraSubRubros = New System.Windows.Forms.ToolStripProgressBar()
         Me.tssRegistrosSubRubros = New System.Windows.Forms.ToolStripStatusLabel()
         Me.dgvSubRubros = New System.Windows.Forms.DataGridView()
         Me.tbpProductos = New System.Windows.Forms.TabPage()
@@ -155,25 +155,25 @@ Partial Class Migrador
         'stsEstadoRubros
         '
         Me.stsEstadoRubros.ImageScalingSize = New System.Drawing.Size(24, 24)
-        Me.stsEstadoRubros.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tssInfoMarcas, Me.tspBarraMarcas, Me.tssRegistrosRubros})
+        Me.stsEstadoRubros.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tssInfoRubros, Me.tspBarraRubros, Me.tssRegistrosRubros})
         Me.stsEstadoRubros.Location = New System.Drawing.Point(0, 348)
         Me.stsEstadoRubros.Name = "stsEstadoRubros"
         Me.stsEstadoRubros.Size = New System.Drawing.Size(725, 22)
         Me.stsEstadoRubros.TabIndex = 10
         Me.stsEstadoRubros.Text = "statusStrip1"
         '
-        'tssInfoMarcas
+        'tssInfoRubros
         '
-        Me.tssInfoMarcas.Name = "tssInfoMarcas"
-        Me.tssInfoMarcas.Size = New System.Drawing.Size(646, 17)
-        Me.tssInfoMarcas.Spring = True
+        Me.tssInfoRubros.Name = "tssInfoRubros"
+        Me.tssInfoRubros.Size = New System.Drawing.Size(646, 17)
+        Me.tssInfoRubros.Spring = True
         '
-        'tspBarraMarcas
+        'tspBarraRubros
         '
-        Me.tspBarraMarcas.Name = "tspBarraMarcas"
-        Me.tspBarraMarcas.Size = New System.Drawing.Size(100, 24)
-        Me.tspBarraMarcas.Style = System.Windows.Forms.ProgressBarStyle.Continuous
-        Me.tspBarraMarcas.Visible = False
+        Me.tspBarraRubros.Name = "tspBarraRubros"
+        Me.tspBarraRubros.Size = New System.Drawing.Size(100, 24)
+        Me.tspBarraRubros.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+        Me.tspBarraRubros.Visible = False
         '
         'tssRegistrosRubros
         '
@@ -205,25 +205,25 @@ Partial Class Migrador
         'stsEstadoSubRubros
         '
         Me.stsEstadoSubRubros.ImageScalingSize = New System.Drawing.Size(24, 24)
-        Me.stsEstadoSubRubros.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolStripStatusLabel1, Me.ToolStripProgressBar1, Me.tssRegistrosSubRubros})
+        Me.stsEstadoSubRubros.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.tssInfoSubRubros, Me.tspBarraSubRubros, Me.tssRegistrosSubRubros})
         Me.stsEstadoSubRubros.Location = New System.Drawing.Point(3, 345)
         Me.stsEstadoSubRubros.Name = "stsEstadoSubRubros"
         Me.stsEstadoSubRubros.Size = New System.Drawing.Size(719, 22)
         Me.stsEstadoSubRubros.TabIndex = 11
         Me.stsEstadoSubRubros.Text = "statusStrip1"
         '
-        'ToolStripStatusLabel1
+        'tssInfoSubRubros
         '
-        Me.ToolStripStatusLabel1.Name = "ToolStripStatusLabel1"
-        Me.ToolStripStatusLabel1.Size = New System.Drawing.Size(640, 17)
-        Me.ToolStripStatusLabel1.Spring = True
+        Me.tssInfoSubRubros.Name = "tssInfoSubRubros"
+        Me.tssInfoSubRubros.Size = New System.Drawing.Size(640, 17)
+        Me.tssInfoSubRubros.Spring = True
         '
-        'ToolStripProgressBar1
+        'tspBarraSubRubros
         '
-        Me.ToolStripProgressBar1.Name = "ToolStripProgressBar1"
-        Me.ToolStripProgressBar1.Size = New System.Drawing.Size(100, 24)
-        Me.ToolStripProgressBar1.Style = System.Windows.Forms.ProgressBarStyle.Continuous
-        Me.ToolStripProgressBar1.Visible = False
+        Me.tspBarraSubRubros.Name = "tspBarraSubRubros"
+        Me.tspBarraSubRubros.Size = New System.Drawing.Size(100, 24)
+        Me.tspBarraSubRubros.Style = System.Windows.Forms.ProgressBarStyle.Continuous
+        Me.tspBarraSubRubros.Visible = False
         '
         'tssRegistrosSubRubros
         '
@@ -941,8 +941,8 @@ Partial Class Migrador
     Friend WithEvents dgvClientes As System.Windows.Forms.DataGridView
     Friend WithEvents dgvProveedores As System.Windows.Forms.DataGridView
     Protected Friend WithEvents stsEstadoRubros As System.Windows.Forms.StatusStrip
-    Protected Friend WithEvents tssInfoMarcas As System.Windows.Forms.ToolStripStatusLabel
-    Protected Friend WithEvents tspBarraMarcas As System.Windows.Forms.ToolStripProgressBar
+    Protected Friend WithEvents tssInfoRubros As System.Windows.Forms.ToolStripStatusLabel
+    Protected Friend WithEvents tspBarraRubros As System.Windows.Forms.ToolStripProgressBar
     Protected WithEvents tssRegistrosRubros As System.Windows.Forms.ToolStripStatusLabel
     Protected Friend WithEvents stsEstadoLocalidades As System.Windows.Forms.StatusStrip
     Protected Friend WithEvents tssInfoLocalidades As System.Windows.Forms.ToolStripStatusLabel
@@ -971,7 +971,7 @@ Partial Class Migrador
     Friend WithEvents tbpSubRubro As System.Windows.Forms.TabPage
     Friend WithEvents dgvSubRubros As System.Windows.Forms.DataGridView
     Protected Friend WithEvents stsEstadoSubRubros As System.Windows.Forms.StatusStrip
-    Protected Friend WithEvents ToolStripStatusLabel1 As System.Windows.Forms.ToolStripStatusLabel
-    Protected Friend WithEvents ToolStripProgressBar1 As System.Windows.Forms.ToolStripProgressBar
+    Protected Friend WithEvents tssInfoSubRubros As System.Windows.Forms.ToolStripStatusLabel
+    Protected Friend WithEvents tspBarraSubRubros As System.Windows.Forms.ToolStripProgressBar
     Protected WithEvents tssRegistrosSubRubros As System.Windows.Forms.ToolStripStatusLabel
 End Class

@@ -1,6 +1,7 @@
 Public Class MigracionTests
 
     Const RubrosMigrados As String = "SELECT IdRubro, NombreRubro FROM Rubros ORDER BY IdRubro"
+    Const LocalidadesMigradas As String = "SELECT IdLocalidad, NombreLocalidad FROM Localidades ORDER BY 1"
 
     <Fact>
     Public Sub MigraRubros()
@@ -20,7 +21,7 @@ Public Class MigracionTests
     Public Sub MigraLocalidadesConElCodigoDeArea()
         Dim carpeta As String = NuevaCarpeta()
         MigrarSinDialogo(carpeta, Function(f) f.tbpLocalidades)
-        Assert.Equal({"341|Rosario", "342|Santa Fe"}, Filas(Siga(carpeta), "SELECT IdLocalidad, NombreLocalidad FROM Localidades ORDER BY 1"))
+        Assert.Equal({"341|Rosario", "342|Santa Fe"}, Filas(Siga(carpeta), LocalidadesMigradas))
     End Sub
 
     ' Rubro 1 is already in the destination, so its row fails and ConfirmCommit asks.
@@ -50,7 +51,7 @@ Public Class MigracionTests
 
             Assert.False(dialogo.Cancel_Button.Visible)
         End Using
-        Assert.Equal({"341|Vieja", "342|Vieja"}, Filas(Siga(carpeta), "SELECT IdLocalidad, NombreLocalidad FROM Localidades ORDER BY 1"))
+        Assert.Equal({"341|Vieja", "342|Vieja"}, Filas(Siga(carpeta), LocalidadesMigradas))
     End Sub
 
     <Fact>
